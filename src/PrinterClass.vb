@@ -1,0 +1,83 @@
+Option Compare Text
+Imports System.IO
+Imports System.Runtime.Serialization
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports System.Drawing.Printing
+
+Public Class PrinterClass
+    Private iDataPath As String = Application.StartupPath ' You can use a completely different path here
+    Public myPrinterSettings As PrinterSettings
+    Public NamePrinterFile As String
+
+    Sub New(NamePrinter As String)
+        NamePrinterFile = NamePrinter
+        myPrinterSettings = DeSerializePrinterSettings()
+    End Sub
+
+    ' only printer settings types may be read back from the file
+    Private Class PrinterSettingsBinder
+        Inherits SerializationBinder
+
+        Public Overrides Function BindToType(assemblyName As String, typeName As String) As Type
+            If typeName.StartsWith("System.Drawing.Printing.", StringComparison.Ordinal) AndAlso assemblyName.StartsWith("System.Drawing,", StringComparison.Ordinal) Then
+                Return Type.GetType(typeName + ", " + assemblyName)
+            End If
+            Throw New SerializationException("Tipo no permitido: " + typeName)
+        End Function
+    End Class
+
+    ' serialize PrinterSettings
+    Private Sub SerializePrinterSettings(ps As PrinterSettings)
+        Dim bf As New BinaryFormatter
+        If Not Directory.Exists(iDataPath) Then
+            Directory.CreateDirectory(iDataPath)
+        End If
+        Dim fs = New FileStream(Path.Combine(iDataPath, NamePrinterFile + ".dat"), FileMode.Create)
+        bf.Serialize(fs, ps)
+        fs.Close()
+    End Sub
+
+    ' deserialize printer settings
+    Private Function DeSerializePrinterSettings() As PrinterSettings
+
+        If Not File.Exists(Path.Combine(iDataPath, NamePrinterFile + ".dat")) Then Return Nothing
+
+        Dim bf As New BinaryFormatter
+        bf.Binder = New PrinterSettingsBinder
+        Dim fs As New FileStream(Path.Combine(iDataPath, NamePrinterFile + ".dat"), FileMode.Open)
+
+        Dim ps As PrinterSettings = bf.Deserialize(fs)
+        fs.Close()
+
+        If ps.IsValid Then
+            Return ps
+        End If
+
+        ' The deserialized printer settings turned out to be invalid
+        Return New PrinterSettings
+
+    End Function
+
+    Sub SetPrinter()
+        Try
+            Dim printDialog1 = New PrintDialog
+            printDialog1.PrinterSettings = myPrinterSettings
+
+            printDialog1.AllowCurrentPage = False
+            printDialog1.AllowSelection = False
+            printDialog1.AllowSomePages = False
+            printDialog1.ShowNetwork = False
+            printDialog1.UseEXDialog = False
+
+
+            If printDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+                myPrinterSettings = printDialog1.PrinterSettings
+                SerializePrinterSettings(myPrinterSettings)
+            End If
+
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+End Class

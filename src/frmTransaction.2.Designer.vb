@@ -1,0 +1,56 @@
+Partial Class frmTransaction
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TLP As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TLPdgvLineas As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents UsrPaging2 As CALRODOR.usrPaging
+    Friend WithEvents TLPdgvCabecera As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents dgvSelector As System.Windows.Forms.DataGridView
+    Friend WithEvents UsrPaging1 As CALRODOR.usrPaging
+    Friend WithEvents lblTransaction As System.Windows.Forms.Label
+    Friend WithEvents cmdCloseTransaction As System.Windows.Forms.Button
+    Friend WithEvents TLPSALIDA As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblAlmacen2 As System.Windows.Forms.Label
+    Friend WithEvents lblFechaCad2 As System.Windows.Forms.Label
+    Friend WithEvents lblStockUd2 As System.Windows.Forms.Label
+    Friend WithEvents dtpFechaCaducidad2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents UsrStockUnits2 As CALRODOR.usrStockUnits
+    Friend WithEvents cmdAdd2 As System.Windows.Forms.Button
+    Friend WithEvents cmbDestino2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdLotes As System.Windows.Forms.Button
+    Friend WithEvents TLPENTRADA As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblAlmacen As System.Windows.Forms.Label
+    Friend WithEvents lblLotePC As System.Windows.Forms.Label
+    Friend WithEvents lblStockUd As System.Windows.Forms.Label
+    Friend WithEvents dtpFechaCaducidad As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtLoteExterno As System.Windows.Forms.TextBox
+    Friend WithEvents UsrStockUnits1 As CALRODOR.usrStockUnits
+    Friend WithEvents cmdAdd As System.Windows.Forms.Button
+    Friend WithEvents cmbDestino As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdSerials As System.Windows.Forms.Button
+    Friend WithEvents TLPMOVE As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblAlmacen3 As System.Windows.Forms.Label
+    Friend WithEvents lblStockUd3 As System.Windows.Forms.Label
+    Friend WithEvents UsrStockUnits3 As CALRODOR.usrStockUnits
+    Friend WithEvents cmdAdd3 As System.Windows.Forms.Button
+    Friend WithEvents cmbDestino3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdSerials2 As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cmbPedidos As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmdRefresh As System.Windows.Forms.Button
+    Friend WithEvents TLPREG As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblStockUd4 As System.Windows.Forms.Label
+    Friend WithEvents UsrStockUnits4 As CALRODOR.usrStockUnits
+    Friend WithEvents cmdSerials3 As System.Windows.Forms.Button
+    Friend WithEvents cmdSeleccionArticulo As System.Windows.Forms.Button
+    Friend WithEvents cmdTipoReg As System.Windows.Forms.Button
+    Friend WithEvents cmbDestino4 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblAlmacen4 As System.Windows.Forms.Label
+    Friend WithEvents dtpFechaCaducidad4 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblFechaCad4 As System.Windows.Forms.Label
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents txtSearch As System.Windows.Forms.TextBox
+    Friend WithEvents tmrTyping As System.Windows.Forms.Timer
+    Friend WithEvents cmdExportaExcel As System.Windows.Forms.Button
+End Class
