@@ -2,6 +2,7 @@ Option Compare Text
 Imports System.Reflection
 Module ExtendedMethods
 
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub DoubleBuffered(ByVal dgv As DataGridView, ByVal setting As Boolean)
         'A function to enable DoubleBuffered on a DataGridView
         Dim dgvType As Type = dgv.[GetType]()
@@ -12,7 +13,7 @@ Module ExtendedMethods
         dgv.AlternatingRowsDefaultCellStyle.BackColor = Color.WhiteSmoke 'set Alternating Row
     End Sub
 
-    Public Sub FadingForm(ByRef frm As Form, ByVal FromOP As Double, ByVal ToOP As Double)
+    Public Sub FadingForm(ByRef frm As Form, Optional ByVal FromOP As Double = 100, Optional ByVal ToOP As Double = 50)
         'Example (FadingForm(me, 0,100))  //From 0 To 100 Fade In
         Dim x As Integer
         Dim y As Integer

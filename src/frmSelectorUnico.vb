@@ -417,7 +417,7 @@ Public Class frmSelectorUnico
 
                     ' Rows can be deleted only when table is warehouse_transaction; for any other
                     ' table nothing happens.
-                    If MsgConfirma(frmConfirma, Traduce("desea_eliminar_el_registro") & dgvSelector.SelectedRows(0).Cells("reference").Value & "?", Nothing, False) Then
+                    If MsgConfirma(Me, Traduce("desea_eliminar_el_registro") & dgvSelector.SelectedRows(0).Cells("reference").Value & "?", Nothing, False) Then
                         If BorraTransaction(dgvSelector.SelectedRows(0).Cells("id").Value) Then
                             MsgBox(Traduce("registro_eliminado"))
                             ' After a delete, both the total and the list are reloaded.

@@ -171,7 +171,7 @@ Partial Public Class frmTPV
             CargaProducto()
             Cursor.Current = Cursors.Default
         Catch ex As Exception
-            Msj("Error al cargar el ticket: " + ex.Message,, MsjAlerta.Error)
+            Msj("Error al cargar el ticket: " + ex.Message)
         Finally
             ' This runs even when the load failed, so the rate display is refreshed either way.
             CargaTarifa()
@@ -217,7 +217,7 @@ Partial Public Class frmTPV
                 CargaTicket(TicketActivo, LineaActiva)
             End If
         Catch ex As Exception
-            Msj(ex.Message,, MsjAlerta.Error)
+            Msj(ex.Message)
         End Try
 
     End Sub

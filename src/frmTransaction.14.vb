@@ -240,7 +240,7 @@ Partial Public Class frmTransaction
 
                         Else
 
-                            Dim leeproducto_id As String = DameDato("products_gtincode",, ,, " AND code = '" & Replace(frmEntradaEscritaReturn, "'", "''") & "'")
+                            Dim leeproducto_id As String = DameDato("products_gtincode", "product_id", "code", frmEntradaEscritaReturn)
 
                             ' An unknown code with No clears the return, and the While condition
                             ' shows the row again. Yes moves on without dispatching this row.
@@ -380,7 +380,7 @@ Partial Public Class frmTransaction
 
 
                         Else
-                            Dim leeproducto_id As String = DameDato("products_gtincode",, ,, " AND code = '" & Replace(frmEntradaEscritaReturn, "'", "''") & "'")
+                            Dim leeproducto_id As String = DameDato("products_gtincode", "product_id", "code", frmEntradaEscritaReturn)
 
                             If leeproducto_id = "" Then
                                 My.Computer.Audio.PlaySystemSound(Media.SystemSounds.Hand)

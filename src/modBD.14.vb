@@ -12,7 +12,7 @@ Partial Module modBD
     ''' <param name="table">Nombre de la tabla de domicilios, por queridilla, aceptamos domicilios de otras tablas</param>
     Function DameDomicilio(table As String, id As Integer, Optional Segmentado As Boolean = False) As String
         Try
-            Dim tbl As DataTable = DameTabla(table, "*", "id", id, "", "", "", "")
+            Dim tbl As DataRowCollection = DameTabla(table, "*", "id", id, "", "", "", "")?.Rows
             Dim ret As String = ""
             If Not tbl Is Nothing Then
                 'Linea 1

@@ -52,8 +52,8 @@ Partial Module modBD
     ''' Returns Nothing rather than an empty table when no rows match. Errors are shown in a message
     ''' box and also give Nothing.
     ''' </summary>
-    Public Function DameTabla(ByVal table As String, ByVal datos As String, ByVal campofiltro As String,
-                            ByVal id As String, Optional ByVal where As String = "",
+    Public Function DameTabla(ByVal table As String, ByVal datos As String, Optional ByVal campofiltro As String = "1",
+                            Optional ByVal id As String = "1", Optional ByVal where As String = "",
                             Optional ByVal limit As String = "", Optional ByVal order As String = "",
                             Optional ByVal group_by As String = "") As DataTable
         Try

@@ -1135,7 +1135,7 @@ Module modFunc
         End Try
         Return SelectorMultiple
     End Function
-    Public Function SelectorOpciones(ByRef frm As Form, options() As String, texto As String, Optional listimages As ImageList = Nothing, Optional ShowInTaskbar As Boolean = False, Optional lst_keys As List(Of String) = Nothing) As String
+    Public Function SelectorOpciones(ByRef frm As Form, options() As String, Optional texto As String = "", Optional listimages As ImageList = Nothing, Optional ShowInTaskbar As Boolean = False, Optional lst_keys As List(Of String) = Nothing) As String
         Try
             With frmSelectorOpciones
                 .NumOptions = options.GetUpperBound(0)
@@ -1299,7 +1299,7 @@ Module modFunc
             Cursor.Current = Cursors.WaitCursor
             SocketClient.Conectar()
             If SocketClient.connected Then
-                SocketClient.EnviarDatos(comando & ControlChars.Etx)
+                SocketClient.EnviarDatos(comando & Chr(ETX))
                 Return SocketClient.LeerSocket
             End If
 

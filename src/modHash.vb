@@ -6,7 +6,7 @@ Module modHash
     Public Function Hash(ByVal pass As String, salt As String, it As Integer) As String
         Try
             Dim deriveBytes As New Rfc2898DeriveBytes(pass, UTF8.GetBytes(salt), it)
-            Hash = Convert.ToBase64String(deriveBytes.GetBytes(20)).ToString
+            Hash = System.Convert.ToBase64String(deriveBytes.GetBytes(20)).ToString
         Catch ex As Exception
             Hash = ""
         End Try
