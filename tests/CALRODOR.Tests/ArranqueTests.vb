@@ -26,6 +26,7 @@ Public Class ArranqueTests
 
     <Fact>
     Public Sub Msj_SeBorraCuandoElTemporizadorLlegaAlMaximo()
+        Dim frmMain As frmMain = CALRODOR.My.MyProject.Forms.frmMain
         modFunc.Msj("aviso", True, 1)
         Assert.Equal("aviso", frmMain.Msjs.Text)
         Dim fin As Date = Now.AddSeconds(5)
