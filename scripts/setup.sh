@@ -12,3 +12,8 @@ if [ -n "$FALTAN" ]; then
 fi
 bash db/setup.sh
 dotnet build src/CALRODOR.vbproj -v q -nologo
+# Ajustes de la instalación (user.config de Mono): orígenes de datos y, para la demostración, la
+# empresa, el almacén y el centro si aún no están puestos. SettingsUpgraded evita el Upgrade() del
+# arranque, que en Mono deja vacíos los ajustes que tienen valor por defecto.
+python3 scripts/settings.py src/bin/Debug/net48/CALRODOR.exe SettingsUpgraded=True DBR=Dsn=TPC DBL=Dsn=TPV \
+    --default Company=1 Warehouse=1 Centre=1 language=es

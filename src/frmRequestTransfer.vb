@@ -630,9 +630,7 @@ Public Class frmRequestTransfer
                         measure_id = 1
                     End If
 
-                    ' The comma is replaced with a dot, so a quantity shown as 2,5 is sent as
-                    ' "2.5".
-                    InsertRequestTransfer(UsrStockUnits1.Stock.Value.ToString.Replace(",", "."), cmbAlmacenOrigen.SelectedValue, cmbAlmacenDestino.SelectedValue, product_id, txtAdditionalInfo.Text, measure_id)
+                    InsertRequestTransfer(UsrStockUnits1.Stock.Value, cmbAlmacenOrigen.SelectedValue, cmbAlmacenDestino.SelectedValue, product_id, txtAdditionalInfo.Text, measure_id)
                     txtAdditionalInfo.Text = ""
 
                     ' The reload refreshes request_stock and the request list with the new

@@ -357,7 +357,7 @@ Partial Module modBD
             ' A new request starts with the full quantity pending, nothing received, both statuses
             ' 0, and the current employee as requester. The date is written in the current
             ' culture's format.
-            SQL += "VALUES (" & quantity & ", " & quantity & ", '" & Now.ToString & "', 0, 0, " & My.Settings.Company & ", " & location_destination_id & ", " & location_origin_id & ", " & product_id & ", " & Session.employee_id & ", 0, ?, " & unit_of_measure_id & ")"
+            SQL += "VALUES (" & Str(quantity) & ", " & Str(quantity) & ", '" & Now.ToString & "', 0, 0, " & My.Settings.Company & ", " & location_destination_id & ", " & location_origin_id & ", " & product_id & ", " & Session.employee_id & ", 0, ?, " & unit_of_measure_id & ")"
 
             Trans = conR.BeginTransaction
 
