@@ -1777,7 +1777,8 @@ Module modFunc
             If pdf Then
                 sheet.ExportAsFixedFormat(0, Application.StartupPath & "\pdf.pdf", 0, True, True, 1, 10, False)
                 If System.IO.File.Exists("pdf.pdf") Then
-                    System.Diagnostics.Process.Start(Application.StartupPath() & "\pdf.pdf")
+                    ' Mono no abre un documento con Process.Start(fichero) (no llega a xdg-open): se abre con xdg-open.
+                    System.Diagnostics.Process.Start("xdg-open", """" & IO.Path.Combine(Application.StartupPath(), "pdf.pdf") & """")
                 End If
                 libro.Saved = True
                 miExcel.Quit()
