@@ -4,9 +4,9 @@
 ' Microsoft.VisualBasic en Mono no usa COM: busca en el ensamblado que llama (y en los .dll/.exe de
 ' su carpeta) una clase con ese ProgId, así que la llamada queda como está.
 ' La hoja guarda las celdas que recibe; los formatos se guardan por filas (negrita, alineación,
-' fondo) y por columnas (formato de número, ancho), que es como GridAExcel los pone, y los usa el PDF. Al hacerse
-' visible, cada libro se escribe en un CSV (Libro1.csv en la carpeta temporal) que se abre con
-' xdg-open si lo hay; ExportAsFixedFormat escribe un PDF con las celdas de la hoja (PdfHoja.vb).
+' fondo) y por columnas (formato de número, ancho), que es como GridAExcel los pone, y el PDF los
+' usa. Al hacerse visible, cada libro se escribe en un CSV (Libro1.csv en la carpeta temporal) que
+' se abre con xdg-open si lo hay; ExportAsFixedFormat escribe un PDF de las celdas (PdfHoja.vb).
 Imports System.IO
 Imports System.Runtime.InteropServices
 
