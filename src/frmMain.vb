@@ -111,6 +111,81 @@ Public Class frmMain
         frmRequestTransfer.SeleccionProducto(product_id)
     End Sub
 
+    Private Sub LogisticaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LogisticaToolStripMenuItem.Click
+        ' Salidas cerradas cuyo envío no ha salido aún (sin logística, pendiente, por aprobar o lista).
+        Dim table As String = "warehouse_transaction T LEFT JOIN logistics_ordertracking OT ON OT.transaction_id = T.id"
+        Dim _select As String = "T.id, T.reference, T.date_close As date, "
+        _select &= "(SELECT S.name FROM sales_saleordersend S JOIN sales_saleorderline SOL ON SOL.sale_order_id = S.sale_order_id JOIN warehouse_trace TR ON TR.sale_order_line_id = SOL.id WHERE TR.transaction_id = T.id LIMIT 1) As destino_envio, "
+        _select &= "OT.shipping_date, (SELECT SH.name FROM logistics_shipper SH WHERE SH.id = OT.shipper_id) As shipper, OT.incoterm, coalesce(OT.status,'') As logistica_status"
+        Dim where As String = " AND T.company_id = " & My.Settings.Company & " AND T.type_of = 1 AND T.close = true AND coalesce(OT.status,'') <> '3'"
+        Dim transaction_id As String = SelectorUnico(table, "id", "T.reference", where, "T.id DESC", Traduce("selec_envio"), _select, clsTipos.TiposNuevo.NewLogisticOUT)
+        If transaction_id <> "" Then ProcesaTransactionLogistica("''", transaction_id, False)
+    End Sub
+
+    ''' <summary>
+    ''' Deja en transactions_logistic (ya rellena por frmTransaction con las recién cerradas) solo
+    ''' las que tienen dirección de envío y las muestra en la barra de estado por su nombre.
+    ''' </summary>
+    Public Sub CargaTransactionsLogistic()
+        Dim nombres As New List(Of String)
+        For Each id As String In transactions_logistic.ToArray
+            If EnvioTransactionLogistic(id) Is Nothing Then
+                transactions_logistic.Remove(id)
+            Else
+                nombres.Add(NombreTransactionLogistic(id))
+            End If
+        Next
+        Msj(Traduce("envios_por_preparar") & Join(nombres.ToArray, ", "), True, 20)
+    End Sub
+
+    ''' <summary>
+    ''' Abre la pantalla de logística de una transacción cerrada, creando antes su seguimiento
+    ''' (NewLogistic) si no lo tiene. Con multiple, al cerrarla sigue con la siguiente de
+    ''' transactions_logistic. filter es el literal SQL de manipulación con que se cierran sus
+    ''' cargas (CierraCargo); "''" la deja vacía.
+    ''' </summary>
+    Public Sub ProcesaTransactionLogistica(filter As String, transaction_id As String, multiple As Boolean)
+        Dim order_tracking As String = OrderTrackingLogistica(transaction_id)
+        If order_tracking <> "" Then
+            Using frm As New frmLogistica
+                frm.order_tracking_id = order_tracking
+                frm.filter = filter
+                frm.ShowDialog(Me)
+            End Using
+        End If
+        If multiple Then
+            Dim i As Integer = transactions_logistic.IndexOf(transaction_id)
+            If i >= 0 And i < transactions_logistic.Count - 1 Then ProcesaTransactionLogistica(filter, transactions_logistic.Item(i + 1), True)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Id del seguimiento de la transacción; si no lo tiene lo crea con el almacén como origen y la
+    ''' dirección de envío del pedido de venta como destino. "" si no se ha podido.
+    ''' </summary>
+    Public Function OrderTrackingLogistica(transaction_id As String) As String
+        Dim order_tracking As String = DameDato("logistics_ordertracking", "id", "transaction_id", transaction_id)
+        If order_tracking <> "" Then Return order_tracking
+        Dim destino As DataRow = EnvioTransactionLogistic(transaction_id)
+        Dim origen As DataSet = DameDataSet("warehouse_location", "*, id As location_id", "id", My.Settings.Warehouse.ToString)
+        If destino Is Nothing Or origen Is Nothing Then
+            MsgConfirma(Me, Traduce("sin_direccion_envio"), Nothing, True)
+            Return ""
+        End If
+        Return NewLogistic(CInt(transaction_id), origen.Tables(0).Rows(0), destino, "", False, "", destino("classification").ToString)
+    End Function
+
+    ''' <summary>
+    ''' Dirección de envío (sales_saleordersend, con la clasificación del pedido) del pedido de venta
+    ''' servido en la transacción, o Nothing.
+    ''' </summary>
+    Private Function EnvioTransactionLogistic(transaction_id As String) As DataRow
+        Dim sale_order As String = DameDato("sales_saleorderline SOL JOIN warehouse_trace T ON T.sale_order_line_id = SOL.id", "sale_order_id", "T.transaction_id", transaction_id)
+        Dim envio As DataSet = DameDataSet("sales_saleordersend", "*, (SELECT SO.classification FROM sales_saleorder SO WHERE SO.id = sale_order_id) As classification", "sale_order_id", sale_order)
+        If envio Is Nothing Then Return Nothing
+        Return envio.Tables(0).Rows(0)
+    End Function
+
     Private Sub CERRARToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles CERRARToolStripMenuItem1.Click
         Me.Close()
     End Sub

@@ -41,7 +41,7 @@ Public Class frmUdStock
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
 
         frmUdStockReturn = Nothing
-        Dispose()
+        Close()
 
     End Sub
     Private Sub cmdOk_Click(sender As Object, e As EventArgs) Handles cmdOk.Click
@@ -53,7 +53,7 @@ Public Class frmUdStock
             If UsrStockUnits1.Stock.Value <> 0 And UsrStockUnits1.Stock.Value <= stock And UsrStockUnits1.Units.Value <= units Then
                 frmUdStockReturn.stock = UsrStockUnits1.Stock.Value
                 frmUdStockReturn.units = UsrStockUnits1.Units.Value
-                Dispose()
+                Close()
             Else
                 MsgConfirma(Me, "Revise la cantidad", Nothing, True)
             End If
