@@ -56,7 +56,7 @@ Public Class frmLogistica
                                              "TR.transaction_id", transaction_id, " AND L.type_of IN ('2','3')", "", "TR.id")
             If linea < dgvLineas.Rows.Count Then dgvLineas.CurrentCell = dgvLineas.Rows(linea).Cells("name")
 
-            If FilaCarga() IsNot Nothing And carga_seleccionada = "" Then carga_seleccionada = FilaCarga().Cells("id").Value.ToString
+            If carga_seleccionada = "" AndAlso FilaCarga() IsNot Nothing Then carga_seleccionada = FilaCarga().Cells("id").Value.ToString
             dgvCargas.DataSource = DameTabla("logistics_cargotracking C",
                                              "C.id, C.cargo_type, C.""order"" As orden, C.name As description, (SELECT F.""order"" FROM logistics_cargotracking F WHERE F.id = C.father_id) As pale, (SELECT COUNT(*) FROM logistics_cargotrackingline CTL WHERE CTL.cargo_tracking_id = C.id) As num_lineas, C.weight As peso",
                                              "C.order_tracking_id", order_tracking_id, "", "", "C.cargo_type, C.""order""")
