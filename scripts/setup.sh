@@ -3,7 +3,7 @@
 # las bases de datos y los orígenes ODBC, compilación y, si existen, los servicios de stubs/.
 set -e
 cd "$(dirname "$0")/.."
-PKGS="mono-complete xvfb xauth postgresql postgresql-contrib odbc-postgresql unixodbc cups cups-bsd cups-client"
+PKGS="mono-complete xvfb xauth postgresql postgresql-contrib odbc-postgresql unixodbc cups cups-bsd cups-client xdg-utils xpdf"
 FALTAN=""
 for p in $PKGS; do dpkg -s "$p" >/dev/null 2>&1 || FALTAN="$FALTAN $p"; done
 if [ -n "$FALTAN" ]; then
@@ -12,3 +12,4 @@ if [ -n "$FALTAN" ]; then
 fi
 bash db/setup.sh
 dotnet build src/CALRODOR.vbproj -v q -nologo
+bash scripts/api_stub.sh

@@ -1339,7 +1339,13 @@ Module modFunc
     Public Sub AbrirPDF(filepath As String)
         Try
             If System.IO.File.Exists(filepath) Then
-                System.Diagnostics.Process.Start(filepath)
+                ' Mono does not open a document by its name (only executables); on Unix xdg-open
+                ' opens it, given the path as written on disk ("\" becomes "/" under MONO_IOMAP).
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    System.Diagnostics.Process.Start("xdg-open", """" & filepath.Replace("\", "/") & """")
+                Else
+                    System.Diagnostics.Process.Start(filepath)
+                End If
             End If
         Catch ex As Exception
             MsgBox("Ha habido un error al leer el fichero: " & filepath & vbCrLf & "ERROR: " & ex.Message)

@@ -8,7 +8,7 @@ Module modMain
     Public APIOFF As Object = False
     Dim uriDEBUG As String = "http://203.0.113.165:8000/api/"
     Public uri As String = ""
-    Dim url_updates As String = "https://updates.example/tpc"
+    Dim url_updates As String = My.Settings.uriUpdates
     Public rm As Resources.ResourceManager
     Public rmCountry As Resources.ResourceManager
     Dim PISTOLA As New clsSerial

@@ -189,6 +189,18 @@ Namespace My
         End Property
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://updates.example/tpc")>  _
+        Public Property uriUpdates() As String
+            Get
+                Return CType(Me("uriUpdates"),String)
+            End Get
+            Set
+                Me("uriUpdates") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Property Centre() As Integer
             Get
