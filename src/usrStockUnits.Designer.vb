@@ -63,7 +63,6 @@ Partial Class usrStockUnits
         Me.Stock.Name = "Stock"
         Me.Stock.Size = New System.Drawing.Size(150, 26)
         Me.Stock.TabIndex = 0
-        Me.Stock.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'lblStock
         '
@@ -96,7 +95,6 @@ Partial Class usrStockUnits
         Me.Units.Name = "Units"
         Me.Units.Size = New System.Drawing.Size(150, 26)
         Me.Units.TabIndex = 3
-        Me.Units.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'lblUnits
         '
