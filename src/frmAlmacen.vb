@@ -419,6 +419,9 @@ Public Class frmAlmacen
             DameTotalReg()
 
             'Eliminamos los datos y las columnas del grid
+            ' Sin autoajuste mientras se quitan las columnas: Mono formatea las celdas que quedan en
+            ' cada columna quitada, cuando las ocultas de las que dependen ya no están.
+            dgvStock.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
             dgvStock.DataSource = Nothing
             dgvStock.Columns.Clear()
 
@@ -451,6 +454,7 @@ Public Class frmAlmacen
             UsrPaging1.cmbPages.SelectedItem = 1
 
             dgvStock.DataSource = ds.Tables(0)
+            dgvStock.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
 
         Catch ex As Exception
 

@@ -16,7 +16,6 @@ Partial Class frmLoading
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "frmLoading"
         Me.ShowInTaskbar = False
-        Me.TopMost = True
     End Sub
 
     Friend WithEvents lblMsj As System.Windows.Forms.Label
