@@ -93,6 +93,10 @@ Public Class frmMain
         AbreMDI(frmAlmacen, Me)
     End Sub
 
+    Private Sub ClientesToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ClientesToolStripMenuItem1.Click
+        AbreMDI(frmClientes, Me)
+    End Sub
+
     Private Sub TraspasosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TraspasosToolStripMenuItem.Click
         Select Case SelectorOpciones(Me, New String() {Traduce("selec_solicitudes_recibidas"), Traduce("selec_solicitudes_emitidas")}, Traduce("btnTraspasos"))
             Case "0"

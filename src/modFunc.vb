@@ -948,7 +948,6 @@ Module modFunc
             Next
 
             frm.MdiParent = contenedor
-            frm.Dock = DockStyle.Fill
             frm.Show()
             frm.WindowState = FormWindowState.Minimized
             frm.WindowState = FormWindowState.Maximized
