@@ -156,7 +156,7 @@ Public Class frmClientes
 
                     Dim drEmptyPais As DataRow = tablaPais.NewRow()
                     drEmptyPais(0) = 0
-                    drEmptyPais(1) = Traduce("selecciona_una_opcion")
+                    drEmptyPais("name") = Traduce("selecciona_una_opcion")
                     tablaPais.Rows.InsertAt(drEmptyPais, 0)
 
                     cmbPais.DataSource = tablaPais
@@ -469,9 +469,11 @@ Public Class frmClientes
             If EnCarga = False And Edicion = False And dgvClientes.SelectedRows.Count > 0 Then
                 rowSelected = dgvClientes.SelectedRows(0).Index
                 CargaCliente()
-            Else
+            ElseIf EnCarga Or Edicion Then
                 ' While loading or editing, any selection change is undone by reselecting the last
                 ' row the user picked. This keeps the grid from switching customer under the form.
+                ' Otherwise a cleared selection stays cleared: a row reselected while a new filter
+                ' removes the rows stays selected in Mono's grid, and then no filter shows rows.
                 If dgvClientes.RowCount > 0 Then
                     dgvClientes.Rows(rowSelected).Selected = True
                 End If
@@ -558,8 +560,9 @@ Public Class frmClientes
             Else
                 ResetForm()
                 If My.Settings.language = "es" Then
-                    ' The country defaults to Spain only when the interface language is Spanish.
-                    cmbPais.SelectedValue = DameDato("config_country", "id", "alpha3_code", "ESP", "", "")
+                    ' The country defaults to Spain only when the interface language is Spanish. The
+                    ' combo's ids are numbers and DameDato gives text, which Mono's combo never matches.
+                    cmbPais.SelectedValue = CInt(Val(DameDato("config_country", "id", "alpha3_code", "ESP", "", "")))
                 End If
                 ' Nuevo must be set before CompruebaTipoPersona runs below, or that call would
                 ' overwrite the blank name with a database value.
@@ -875,8 +878,9 @@ Public Class frmClientes
     End Sub
 
     Private Sub frmClientes_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        ' The form is disposed once it is closed, so it cannot be shown again.
-        Me.Dispose()
+        ' The maintenance screen is disposed once it is closed. The selector is kept, because
+        ' frmTPV shows its one instance again for every customer choice.
+        If Not ModoSelector Then Me.Dispose()
     End Sub
 
     Protected Overrides ReadOnly Property CreateParams As CreateParams
