@@ -74,7 +74,7 @@ Module modMain
         cmd.NewClient = "C10"
         cmd.UpdateClient = "C11"
         SocketClient = WinSockClient.Instance
-        SocketClient.IPDelHost = "203.0.113.103"
+        SocketClient.IPDelHost = My.Settings.SocketHost
         SocketClient.PuertoDelHost = "9999"
 
         Dim listimages As New ImageList

@@ -268,6 +268,18 @@ Namespace My
                 Me("DBL") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("203.0.113.103")>  _
+        Public Property SocketHost() As String
+            Get
+                Return CType(Me("SocketHost"),String)
+            End Get
+            Set
+                Me("SocketHost") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
