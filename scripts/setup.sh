@@ -13,11 +13,13 @@ fi
 bash db/setup.sh
 dotnet build src/CALRODOR.vbproj -v q -nologo
 bash scripts/api_stub.sh
+bash scripts/socket_stub.sh
 # Ajustes de la instalación (user.config de Mono): orígenes de datos, direcciones de la API y de las
 # actualizaciones (el sustituto de stubs/ApiStub) y, para la demostración, la empresa, el almacén y
 # el centro si aún no están puestos. SettingsUpgraded evita el Upgrade() del arranque, que en Mono
-# deja vacíos los ajustes que tienen valor por defecto.
+# deja vacíos los ajustes que tienen valor por defecto. SocketHost: el servicio de clientes, el
+# sustituto de stubs/SocketStub.
 PORT="${CALRODOR_STUB_PORT:-8800}"
 python3 scripts/settings.py src/bin/Debug/net48/CALRODOR.exe SettingsUpgraded=True DBR=Dsn=TPC DBL=Dsn=TPV \
-    "uriAPI=http://127.0.0.1:$PORT/api/" "uriUpdates=http://127.0.0.1:$PORT/updates" \
+    "uriAPI=http://127.0.0.1:$PORT/api/" "uriUpdates=http://127.0.0.1:$PORT/updates" SocketHost=127.0.0.1 \
     --default Company=1 Warehouse=1 Centre=1 language=es
