@@ -948,7 +948,8 @@ Module modFunc
             Next
 
             frm.MdiParent = contenedor
-            frm.Dock = DockStyle.Fill
+            ' No Dock = Fill: the maximized child already fills the MDI area, and under Mono docking a
+            ' maximized MDI child makes it resize itself without end.
             frm.Show()
             frm.WindowState = FormWindowState.Minimized
             frm.WindowState = FormWindowState.Maximized
