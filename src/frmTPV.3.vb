@@ -25,7 +25,9 @@ Partial Public Class frmTPV
             dgvTicket.Font = New Font("Segoe UI", 10)
             CargaUsuario()
             WB.Navigate("about:blank")
-            WB.Document.OpenNew(False)
+            ' Under Mono there is no browser engine and Document stays Nothing; the "?." keeps that
+            ' from skipping CargaTickets below.
+            WB.Document?.OpenNew(False)
             WB.Refresh()
             CargaTickets()
         Catch ex As Exception
@@ -69,7 +71,7 @@ Partial Public Class frmTPV
                     product_select("price") = CDbl(DameDato("products_productratesale", "price", "1", "1", " AND product_id = " & product_select("id").ToString & " AND rate_id = " & IIf(ClientRate <> "", ClientRate, MainRate).ToString))
                     product_select("price_units") = DameDato("products_productratesale", "units", "1", "1", " AND product_id = " & product_select("id").ToString & " AND rate_id = " & IIf(ClientRate <> "", ClientRate, MainRate).ToString)
                     LineaActiva = AñadeLineaTicket(TicketActivo, CInt(product_select("id")), product_select("name").ToString, CDbl(product_select("quantity")), CInt(product_select("units")),
-                                             product_select("measure").ToString, CInt(product_select("measure_id")), CDbl(product_select("precio")), CDbl(product_select("value_tax")),
+                                             product_select("measure").ToString, CInt(product_select("measure_id")), CDbl(product_select("price")), CDbl(product_select("value_tax")),
                                              product_select("type_value_tax").ToString, CDbl(product_select("discount")), product_select("type_discount").ToString, CInt(product_select("product_rate_id")),
                                              CInt(product_select("tax_id")), CInt(product_select("price_units")), CDbl(product_select("equivalence_surcharge")), CInt(product_select("rate_id")))
                     ' The ticket is reloaded with the new line as the active one.
