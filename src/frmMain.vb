@@ -111,6 +111,10 @@ Public Class frmMain
         frmRequestTransfer.SeleccionProducto(product_id)
     End Sub
 
+    Private Sub TPVToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles TPVToolStripMenuItem1.Click
+        AbreMDI(frmTPV, Me)
+    End Sub
+
     Private Sub CERRARToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles CERRARToolStripMenuItem1.Click
         Me.Close()
     End Sub

@@ -99,6 +99,7 @@ Module modMain
                     dsClientesMain = DameTabla("customers_customer", DameSelectClientes(), "1", "1", "", "", "", "")
                     CargaDSProductos()
                     MainRate = DameMainRate()
+                    currencysymbol = Currency()
                 Case "1"
                     ModoTrabajo = clsTipos.ModosTrabajo.Almacen
                     CargaDSProductos()
