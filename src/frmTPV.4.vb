@@ -143,6 +143,9 @@ Partial Public Class frmTPV
             bsTicket.DataSource = dsTicket
             ' Lines are shown in date order, which matches the order num_line was assigned in.
             If Not IsNothing(dsTicket) Then bsTicket.Sort = "date_oculto"
+            ' Unbinding first makes the grid take the new table's columns; Mono's grid keeps none
+            ' when an empty ticket (no table) gets its first line.
+            dgvTicket.DataSource = Nothing
             dgvTicket.DataSource = bsTicket
             FormatoColumnas(dgvTicket)
 
