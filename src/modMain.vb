@@ -195,12 +195,14 @@ Module modMain
         Dim UpdateClient As String
     End Structure
     Public cmd As ComandosSocket
+    ' The picture window (MuestraFoto) is shown with ShowDialog: it is closed, not disposed, because
+    ' under Mono disposing a modal form leaves every other window disabled.
     Public Sub CierraForm(sender As Object, e As EventArgs)
-        CType(sender, PictureBox).FindForm.Dispose()
+        CType(sender, PictureBox).FindForm.Close()
     End Sub
     Public Sub KeyDown(sender As Object, e As KeyEventArgs)
         If e.KeyCode = Keys.Escape Then
-            CType(sender, Form).Dispose()
+            CType(sender, Form).Close()
         End If
     End Sub
     Public Sub OpenDrawer(Optional OC As String = "")
