@@ -150,11 +150,11 @@ Partial Public Class frmTPV
         'TableLayoutPanel5
         '
         Me.TableLayoutPanel5.ColumnCount = 5
-        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 34.0!))
-        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 110.0!))
+        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 45.0!))
+        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 100.0!))
         Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 40.0!))
-        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 66.0!))
-        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 120.0!))
+        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 55.0!))
+        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 110.0!))
         Me.TableLayoutPanel5.RowCount = 1
         Me.TableLayoutPanel5.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel5.Controls.Add(Me.TableLayoutPanel6, 0, 0)
@@ -520,11 +520,12 @@ Partial Public Class frmTPV
         Me.cmdImgAnt.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cmdImgAnt.FlatAppearance.BorderSize = 0
         Me.cmdImgAnt.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdImgAnt.ForeColor = System.Drawing.Color.DimGray
         Me.cmdImgAnt.Image = My.Resources.Resources.previous_24
         Me.cmdImgAnt.Margin = New System.Windows.Forms.Padding(2)
         Me.cmdImgAnt.Name = "cmdImgAnt"
         Me.cmdImgAnt.TabStop = False
-        Me.cmdImgAnt.Text = ""
+        Me.cmdImgAnt.Text = "<"
         Me.cmdImgAnt.UseVisualStyleBackColor = False
         '
         'cmdImgSig
@@ -533,11 +534,12 @@ Partial Public Class frmTPV
         Me.cmdImgSig.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.cmdImgSig.FlatAppearance.BorderSize = 0
         Me.cmdImgSig.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdImgSig.ForeColor = System.Drawing.Color.DimGray
         Me.cmdImgSig.Image = My.Resources.Resources.next_24
         Me.cmdImgSig.Margin = New System.Windows.Forms.Padding(2)
         Me.cmdImgSig.Name = "cmdImgSig"
         Me.cmdImgSig.TabStop = False
-        Me.cmdImgSig.Text = ""
+        Me.cmdImgSig.Text = ">"
         Me.cmdImgSig.UseVisualStyleBackColor = False
         '
         'pic
