@@ -210,6 +210,9 @@ Public Class frmPayments
             bsPayments.Sort = ""
             bsPayments.DataSource = dsPayments
             If dsPayments IsNot Nothing Then bsPayments.Sort = "date_oculto"
+            ' Unbinding first makes the grid take the new table's columns; Mono's grid keeps none
+            ' when the first payment arrives on a grid bound to no table.
+            dgvPayments.DataSource = Nothing
             dgvPayments.DataSource = bsPayments
             FormatoColumnas(dgvPayments)
 
