@@ -1340,7 +1340,13 @@ Module modFunc
     Public Sub AbrirPDF(filepath As String)
         Try
             If System.IO.File.Exists(filepath) Then
-                System.Diagnostics.Process.Start(filepath)
+                ' Mono does not open a document by its name (only executables); on Unix xdg-open
+                ' opens it, given the path as written on disk ("\" becomes "/" under MONO_IOMAP).
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    System.Diagnostics.Process.Start("xdg-open", """" & filepath.Replace("\", "/") & """")
+                Else
+                    System.Diagnostics.Process.Start(filepath)
+                End If
             End If
         Catch ex As Exception
             MsgBox("Ha habido un error al leer el fichero: " & filepath & vbCrLf & "ERROR: " & ex.Message)
@@ -1778,7 +1784,8 @@ Module modFunc
             If pdf Then
                 sheet.ExportAsFixedFormat(0, Application.StartupPath & "\pdf.pdf", 0, True, True, 1, 10, False)
                 If System.IO.File.Exists("pdf.pdf") Then
-                    System.Diagnostics.Process.Start(Application.StartupPath() & "\pdf.pdf")
+                    ' Mono no abre un documento con Process.Start(fichero) (no llega a xdg-open): se abre con xdg-open.
+                    System.Diagnostics.Process.Start("xdg-open", """" & IO.Path.Combine(Application.StartupPath(), "pdf.pdf") & """")
                 End If
                 libro.Saved = True
                 miExcel.Quit()
