@@ -3,6 +3,13 @@
 set -e
 cd "$(dirname "$0")/.."
 bash scripts/setup.sh
+# --tpv deja la instalación como punto de venta (ajuste TPV del user.config; sin él, el ajuste queda
+# como esté) y, si aún no los tiene, el ancho del tique y los códigos de apertura del cajón.
+if [ "${1:-}" = "--tpv" ]; then
+    shift
+    python3 scripts/settings.py src/bin/Debug/net48/CALRODOR.exe TPV=True \
+        --default TicketCharNum=40 DrawerCodes=27,112,0,25,250
+fi
 export MONO_IOMAP=all LANG=es_ES.UTF-8
 cd src/bin/Debug/net48
 if [ -z "$DISPLAY" ]; then

@@ -395,7 +395,7 @@ Partial Public Class frmTPV
         Me.dgvTicket.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.AliceBlue
         Me.dgvTicket.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
-        Me.dgvTicket.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.dgvTicket.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvTicket.BackgroundColor = System.Drawing.SystemColors.Window
         Me.dgvTicket.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvTicket.Dock = System.Windows.Forms.DockStyle.Fill
