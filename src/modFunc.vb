@@ -948,7 +948,8 @@ Module modFunc
             Next
 
             frm.MdiParent = contenedor
-            frm.Dock = DockStyle.Fill
+            ' Sin Dock: la ventana hija se maximiza y ya llena el contenedor; en Mono, Dock Fill y
+            ' maximizada se disputan el tamaño y la ventana tarda minutos en dibujarse.
             frm.Show()
             frm.WindowState = FormWindowState.Minimized
             frm.WindowState = FormWindowState.Maximized
