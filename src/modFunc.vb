@@ -948,8 +948,8 @@ Module modFunc
             Next
 
             frm.MdiParent = contenedor
-            ' No Dock = Fill: the maximized child already fills the MDI area, and under Mono docking a
-            ' maximized MDI child makes it resize itself without end.
+            ' Sin Dock: la ventana hija se maximiza y ya llena el contenedor; en Mono, Dock Fill y
+            ' maximizada se disputan el tamaño y la ventana tarda minutos en dibujarse.
             frm.Show()
             frm.WindowState = FormWindowState.Minimized
             frm.WindowState = FormWindowState.Maximized
