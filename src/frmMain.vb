@@ -115,6 +115,10 @@ Public Class frmMain
         frmRequestTransfer.SeleccionProducto(product_id)
     End Sub
 
+    Private Sub TPVToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles TPVToolStripMenuItem1.Click
+        AbreMDI(frmTPV, Me)
+    End Sub
+
     Private Sub LogisticaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LogisticaToolStripMenuItem.Click
         ' Salidas cerradas cuyo envío no ha salido aún (sin logística, pendiente, por aprobar o lista).
         Dim table As String = "warehouse_transaction T LEFT JOIN logistics_ordertracking OT ON OT.transaction_id = T.id"
