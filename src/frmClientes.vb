@@ -192,9 +192,10 @@ Public Class frmClientes
                 Case e.KeyCode = Keys.Escape
                     If ModoSelector Then
                         ClienteSeleccionado = ""
-                        ' In selector mode, Escape hides the form instead of closing it and
-                        ' returns no customer.
-                        Me.Hide()
+                        ' In selector mode, Escape closes the form (kept for the next use, see
+                        ' FormClosed) and returns no customer. Hiding it instead left Mono's other
+                        ' windows disabled after the dialog.
+                        Me.Close()
                     End If
 
 
