@@ -4,4 +4,9 @@ set -e
 cd "$(dirname "$0")/.."
 RESET=1 bash scripts/setup.sh
 export MONO_IOMAP=all LANG=es_ES.UTF-8 DOTNET_CLI_UI_LANGUAGE=en
+# Las pruebas no abren visores: mientras corren, xdg-open no hace nada.
+VISOR="$(mktemp -d)"
+printf '#!/bin/sh\nexit 0\n' > "$VISOR/xdg-open"
+chmod +x "$VISOR/xdg-open"
+export PATH="$VISOR:$PATH"
 xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test tests/CALRODOR.Tests/CALRODOR.Tests.vbproj -nologo "$@"
