@@ -42,6 +42,7 @@ Partial Class frmConfig
         Me.TabPage2 = New System.Windows.Forms.TabPage()
         Me.TableLayoutPanel4 = New System.Windows.Forms.TableLayoutPanel()
         Me.dgvUsers = New System.Windows.Forms.DataGridView()
+        Me.UsrPaging1 = New CALRODOR.usrPaging()
         Me.TabPage3 = New System.Windows.Forms.TabPage()
         Me.TableLayoutPanel3 = New System.Windows.Forms.TableLayoutPanel()
         Me.chkPrintPurchase = New System.Windows.Forms.CheckBox()
@@ -364,6 +365,7 @@ Partial Class frmConfig
         '
         Me.TableLayoutPanel4.ColumnCount = 1
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel4.Controls.Add(Me.UsrPaging1, 0, 0)
         Me.TableLayoutPanel4.Controls.Add(Me.dgvUsers, 0, 1)
         Me.TableLayoutPanel4.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel4.Location = New System.Drawing.Point(3, 2)
@@ -375,6 +377,12 @@ Partial Class frmConfig
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 16.0!))
         Me.TableLayoutPanel4.Size = New System.Drawing.Size(1616, 711)
         Me.TableLayoutPanel4.TabIndex = 0
+        '
+        'UsrPaging1
+        '
+        Me.UsrPaging1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.UsrPaging1.Name = "UsrPaging1"
+        Me.UsrPaging1.TabStop = False
         '
         'dgvUsers
         '

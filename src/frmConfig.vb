@@ -522,7 +522,9 @@ Public Class frmConfig
     Private Sub ActivaTab(tb As TabPage)
 
         Try
-            For Each t As TabPage In TabControl1.TabPages
+            ' The pages are walked over a copy: under mono, detaching a page while enumerating the
+            ' live collection skips the next one.
+            For Each t As TabPage In TabControl1.TabPages.Cast(Of TabPage).ToList
                 ' Detaching every page and reattaching one leaves a single tab, so the top menu is
                 ' the only way to switch pages.
                 t.Parent = Nothing

@@ -111,6 +111,10 @@ Public Class frmMain
         frmRequestTransfer.SeleccionProducto(product_id)
     End Sub
 
+    Private Sub ToolsMenu_Click(sender As Object, e As EventArgs) Handles ToolsMenu.Click, ToolsMenuTPV.Click
+        AbreMDI(frmConfig, Me)
+    End Sub
+
     Private Sub CERRARToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles CERRARToolStripMenuItem1.Click
         Me.Close()
     End Sub

@@ -947,8 +947,9 @@ Module modFunc
                 child.Close()
             Next
 
+            ' No Dock = Fill: under mono the docked bounds and the maximized MDI bounds (which take
+            ' in the border) replace each other endlessly, and the form never gets painted.
             frm.MdiParent = contenedor
-            frm.Dock = DockStyle.Fill
             frm.Show()
             frm.WindowState = FormWindowState.Minimized
             frm.WindowState = FormWindowState.Maximized
