@@ -26,9 +26,31 @@ Public Class PrinterClass
         End Function
     End Class
 
+    ' Mono's PrinterSettings holds collections that are not marked serializable, so the file keeps
+    ' the printer's name and copies through this surrogate and the settings are rebuilt from them.
+    Private Class PrinterSettingsSurrogate
+        Implements ISerializationSurrogate
+
+        Public Sub GetObjectData(obj As Object, info As SerializationInfo, context As StreamingContext) Implements ISerializationSurrogate.GetObjectData
+            info.AddValue("PrinterName", CType(obj, PrinterSettings).PrinterName)
+            info.AddValue("Copies", CType(obj, PrinterSettings).Copies)
+        End Sub
+
+        Public Function SetObjectData(obj As Object, info As SerializationInfo, context As StreamingContext, selector As ISurrogateSelector) As Object Implements ISerializationSurrogate.SetObjectData
+            Return New PrinterSettings With {.PrinterName = info.GetString("PrinterName"), .Copies = info.GetInt16("Copies")}
+        End Function
+    End Class
+
+    Private Shared Function Surrogates() As SurrogateSelector
+        Dim ss As New SurrogateSelector
+        ss.AddSurrogate(GetType(PrinterSettings), New StreamingContext(StreamingContextStates.All), New PrinterSettingsSurrogate)
+        Return ss
+    End Function
+
     ' serialize PrinterSettings
     Private Sub SerializePrinterSettings(ps As PrinterSettings)
         Dim bf As New BinaryFormatter
+        bf.SurrogateSelector = Surrogates()
         If Not Directory.Exists(iDataPath) Then
             Directory.CreateDirectory(iDataPath)
         End If
@@ -44,6 +66,7 @@ Public Class PrinterClass
 
         Dim bf As New BinaryFormatter
         bf.Binder = New PrinterSettingsBinder
+        bf.SurrogateSelector = Surrogates()
         Dim fs As New FileStream(Path.Combine(iDataPath, NamePrinterFile + ".dat"), FileMode.Open)
 
         Dim ps As PrinterSettings = bf.Deserialize(fs)
