@@ -1,6 +1,7 @@
 #!/bin/bash
 # Prepara la máquina para arrancar o probar CALRODOR: paquetes de Debian que falten, PostgreSQL con
-# las bases de datos y los orígenes ODBC, compilación y, si existen, los servicios de stubs/.
+# las bases de datos y los orígenes ODBC (también en el registro de mono), CUPS con las colas de
+# tiques y etiquetas, compilación y, si existen, los servicios de stubs/.
 set -e
 cd "$(dirname "$0")/.."
 PKGS="mono-complete xvfb xauth postgresql postgresql-contrib odbc-postgresql unixodbc cups cups-bsd cups-client"
@@ -11,4 +12,6 @@ if [ -n "$FALTAN" ]; then
     DEBIAN_FRONTEND=noninteractive apt-get install -y $FALTAN
 fi
 bash db/setup.sh
+bash scripts/dsn-registro.sh
+bash scripts/impresoras.sh
 dotnet build src/CALRODOR.vbproj -v q -nologo
