@@ -6,6 +6,7 @@
 # manda RawPrinterHelper (lp -o raw). Sin systemd: arranca cupsd si no corre. Idempotente; como root.
 set -e
 cd "$(dirname "$0")"
+export LC_ALL=C
 SALIDA=/var/spool/calrodor
 install -m 0700 cups-backend.sh /usr/lib/cups/backend/calrodor
 mkdir -p /run/cups "$SALIDA"
@@ -18,5 +19,7 @@ for COLA in Tiquet Etiquetas; do
     if ! lpstat -v "$COLA" 2>/dev/null | grep -q "calrodor:$SALIDA/$COLA"; then
         lpadmin -p "$COLA" -E -v "calrodor:$SALIDA/$COLA" -o printer-is-shared=false
     fi
+    cupsenable "$COLA"
+    cupsaccept "$COLA"
 done
 lpstat -d 2>/dev/null | grep -q ": Tiquet" || lpadmin -d Tiquet
