@@ -74,7 +74,7 @@ Module modMain
         cmd.NewClient = "C10"
         cmd.UpdateClient = "C11"
         SocketClient = WinSockClient.Instance
-        SocketClient.IPDelHost = "203.0.113.103"
+        SocketClient.IPDelHost = My.Settings.SocketHost
         SocketClient.PuertoDelHost = "9999"
 
         Dim listimages As New ImageList
@@ -99,6 +99,7 @@ Module modMain
                     dsClientesMain = DameTabla("customers_customer", DameSelectClientes(), "1", "1", "", "", "", "")
                     CargaDSProductos()
                     MainRate = DameMainRate()
+                    currencysymbol = Currency()
                 Case "1"
                     ModoTrabajo = clsTipos.ModosTrabajo.Almacen
                     CargaDSProductos()
@@ -194,12 +195,14 @@ Module modMain
         Dim UpdateClient As String
     End Structure
     Public cmd As ComandosSocket
+    ' The picture window (MuestraFoto) is shown with ShowDialog: it is closed, not disposed, because
+    ' under Mono disposing a modal form leaves every other window disabled.
     Public Sub CierraForm(sender As Object, e As EventArgs)
-        CType(sender, PictureBox).FindForm.Dispose()
+        CType(sender, PictureBox).FindForm.Close()
     End Sub
     Public Sub KeyDown(sender As Object, e As KeyEventArgs)
         If e.KeyCode = Keys.Escape Then
-            CType(sender, Form).Dispose()
+            CType(sender, Form).Close()
         End If
     End Sub
     Public Sub OpenDrawer(Optional OC As String = "")
