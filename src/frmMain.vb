@@ -115,6 +115,10 @@ Public Class frmMain
         frmRequestTransfer.SeleccionProducto(product_id)
     End Sub
 
+    Private Sub ToolsMenu_Click(sender As Object, e As EventArgs) Handles ToolsMenu.Click, ToolsMenuTPV.Click
+        AbreMDI(frmConfig, Me)
+    End Sub
+
     Private Sub TPVToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles TPVToolStripMenuItem1.Click
         AbreMDI(frmTPV, Me)
     End Sub
