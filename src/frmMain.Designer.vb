@@ -47,7 +47,7 @@ Partial Class frmMain
         '
         'MenuStrip
         '
-        Me.MenuStrip.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Bold)
+        Me.MenuStrip.Font = New System.Drawing.Font("Segoe UI", 10.0!, System.Drawing.FontStyle.Bold)
         Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SesionToolStripMenuItem, Me.EntradaAlmacénToolStripMenuItem, Me.SalidaAlmacénToolStripMenuItem, Me.MovimientoAlmacénToolStripMenuItem, Me.RegularizaToolStripMenuItem, Me.ConsultaToolStripMenuItem, Me.TraspasosToolStripMenuItem, Me.LogisticaToolStripMenuItem, Me.ToolsMenu, Me.TPVToolStripMenuItem1, Me.ClientesToolStripMenuItem1, Me.ToolsMenuTPV, Me.CERRARToolStripMenuItem1})
         Me.MenuStrip.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip.Name = "MenuStrip"
