@@ -1654,7 +1654,7 @@ Module modFunc
         sel &= "multiplier as pack1, "
         sel &= "(SELECT COUNT(*) FROM products_productpack PP WHERE PP.product_id = products_product.id) As pack2, "
         sel &= "'0' as type_discount, 0.0 as discount, "
-        sel &= MainRate & " As rate_id, 0 as product_rate_id, 0.0 as price, false as price_units, "
+        sel &= IIf(MainRate = "", "0", MainRate) & " As rate_id, 0 as product_rate_id, 0.0 as price, false as price_units, "
         sel &= "coalesce(tax_id,0) As tax_id, coalesce(type_value_tax,'0') As type_value_tax, coalesce(value_tax,0) As value_tax, equivalence_surcharge"
         Return sel
     End Function
