@@ -198,6 +198,153 @@ Public Class frmMain
         Return envio.Tables(0).Rows(0)
     End Function
 
+    Private Sub EntradaAlmacénToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EntradaAlmacénToolStripMenuItem.Click
+        AbreTransaccion(clsTipos.TiposNuevo.NewTransactionIN, "'0','3'", Traduce("btnEntrada"))
+    End Sub
+
+    Private Sub SalidaAlmacénToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SalidaAlmacénToolStripMenuItem.Click
+        AbreTransaccion(clsTipos.TiposNuevo.NewTransactionOUT, "'1','4'", Traduce("btnSalida"))
+    End Sub
+
+    Private Sub MovimientoAlmacénToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MovimientoAlmacénToolStripMenuItem.Click
+        AbreTransaccion(clsTipos.TiposNuevo.NewTransactionMOVE, "'2'", Traduce("btnMovimiento"))
+    End Sub
+
+    Private Sub RegularizaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegularizaToolStripMenuItem.Click
+        AbreTransaccion(clsTipos.TiposNuevo.NewTransactionR, "'7'", Traduce("btnRegulariza"))
+    End Sub
+
+    ''' <summary>
+    ''' Lets the user pick an open transaction of the given kinds of this warehouse, or create one
+    ''' with the selector's NUEVO, asks for the kind and partner of one that has none yet, and opens
+    ''' it in frmTransaction.
+    ''' </summary>
+    Private Sub AbreTransaccion(tipo As clsTipos.TiposNuevo, types_of As String, texto As String)
+        Try
+            Dim _select As String = "id, type_of, reference, date, " &
+                "coalesce((SELECT S.corporate_name FROM suppliers_supplier S WHERE S.id = warehouse_transaction.supplier_id),'-') As supplier, " &
+                "coalesce((SELECT C.corporate_name FROM customers_customer C WHERE C.id = warehouse_transaction.customer_id),'-') As customer, " &
+                "(SELECT E.name || ' ' || E.first_surname || ' ' || E.second_surname FROM staff_employee E WHERE E.id = warehouse_transaction.who_id) As usuario, " &
+                "(SELECT COUNT(*) FROM warehouse_trace TR WHERE TR.transaction_id = warehouse_transaction.id) As num_trazas, " &
+                "CASE WHEN (SELECT COUNT(*) FROM warehouse_trace TR WHERE TR.transaction_id = warehouse_transaction.id) = 0 THEN 1 ELSE 0 END As eliminable, trading_offer"
+            Dim id As String = SelectorUnico("warehouse_transaction", "id", "reference", " AND close = false AND type_of IN (" & types_of & ") AND location_id = " & My.Settings.Warehouse, "date DESC", texto, _select, tipo)
+            If id = "" Then Exit Sub
+            Dim T As DataRow = DameRow("warehouse_transaction", "*", "id", id)
+            If T Is Nothing Then Exit Sub
+
+            ' The form is built only once everything is known: its typing timer starts with it.
+            Dim transaction As String = id
+            Dim transactions As List(Of String) = Nothing
+            Dim multi_cli_addr As String = ""
+            Dim trading_offer As Boolean = CBool(T("trading_offer"))
+            Dim clienteproveedor As String = T("supplier_id").ToString & T("customer_id").ToString
+            Dim destination_address As String = T("send_addr_reference").ToString
+            Dim transaction_origin As String = T("transaction_origin_id").ToString
+            Dim location_destination_id As String = T("location_destination_id").ToString
+            Dim tipoentrada As String = DameTipoEntrada(T("type_of").ToString, T("supplier_id").ToString, T("customer_id").ToString)
+
+            Dim centre As String = " AND (centre_id = " & My.Settings.Centre & " OR centre_id IS NULL)"
+            Select Case T("type_of").ToString
+                Case "0"
+                    If tipoentrada = "" Then
+                        Select Case SelectorOpciones(Me, {Traduce("entrada"), Traduce("devolucion_venta")}, texto)
+                            Case "0"
+                                clienteproveedor = SelectorUnico("purchases_purchaseorder", "supplier_id", "reference", centre & " AND send_date IS NOT NULL AND status IN ('0','1') AND order_type = '0' AND id IN (SELECT L.purchase_order_id FROM purchases_purchaseorderline L WHERE L.quantity_pending > 0)", "date DESC", Traduce("selec_pedidocompra"),
+                                                                     "id, reference, date, send_date, supplier_id, (SELECT S.corporate_name FROM suppliers_supplier S WHERE S.id = supplier_id) As supplier, coalesce((SELECT R.trading_offer FROM products_ratepurchase R WHERE R.id = rate_id),false) As trading_offer", , "trading_offer")
+                                tipoentrada = "0"
+                            Case "1"
+                                clienteproveedor = SelectorUnico("sales_saleorder", "customer_id", "reference", centre & " AND status IN ('0','1') AND order_type = '1' AND confirmation_date IS NOT NULL AND id IN (SELECT L.sale_order_id FROM sales_saleorderline L WHERE L.quantity_pending > 0 AND L.rejected = false)", "date DESC", Traduce("selec_devolventa"),
+                                                                     "id, reference, date, customer_id, (SELECT C.corporate_name FROM customers_customer C WHERE C.id = customer_id) As customer, coalesce((SELECT R.trading_offer FROM products_ratesale R WHERE R.id = rate_id),false) As trading_offer", , "trading_offer")
+                                tipoentrada = "1"
+                            Case Else
+                                Exit Sub
+                        End Select
+                        If clienteproveedor = "" Then Exit Sub
+                        trading_offer = CBool(frmSelectorUnicoReturn2)
+                    End If
+                Case "1"
+                    If tipoentrada = "" Then
+                        Select Case SelectorOpciones(Me, {Traduce("salida"), Traduce("devolucion_compra")}, texto)
+                            Case "0"
+                                ' One or several sale orders: one customer and address is served in
+                                ' this transaction, several get one new transaction each.
+                                Dim pedidos As String = "(SELECT O.id, O.reference, O.date, C.corporate_name As customer, coalesce(S.name,'') As destino_envio, " &
+                                    "O.customer_id || '#' || coalesce(S.reference,'') As cli_addr, coalesce(R.trading_offer,false) As trading_offer, 1 As num " &
+                                    "FROM sales_saleorder O LEFT JOIN customers_customer C ON C.id = O.customer_id LEFT JOIN sales_saleordersend S ON S.sale_order_id = O.id LEFT JOIN products_ratesale R ON R.id = O.rate_id " &
+                                    "WHERE O.company_id = " & My.Settings.Company & " AND (O.centre_id = " & My.Settings.Centre & " OR O.centre_id IS NULL) AND O.status IN ('0','1') AND O.order_type = '0' AND O.confirmation_date IS NOT NULL " &
+                                    "AND O.id IN (SELECT L.sale_order_id FROM sales_saleorderline L WHERE L.quantity_pending > 0 AND L.rejected = false)) X"
+                                frmSelectorMultipleReturn.Clear()
+                                Dim elegidos As Dictionary(Of Integer, String) = SelectorMultiple(pedidos, "cli_addr", "reference", "", "date DESC", Traduce("selec_pedidoventa"), "num", "id, reference, customer, destino_envio, cli_addr, trading_offer, num")
+                                If elegidos.Count = 0 Then Exit Sub
+                                Dim cli_addr As List(Of String) = elegidos.Values.Distinct.ToList
+                                trading_offer = (DameDato("products_ratesale", "trading_offer", "id", DameDato("sales_saleorder", "rate_id", "id", elegidos.Keys.First.ToString)) = "1")
+                                tipoentrada = "2"
+                                If cli_addr.Count = 1 Then
+                                    clienteproveedor = cli_addr(0).Split("#")(0)
+                                    destination_address = cli_addr(0).Split("#")(1)
+                                Else
+                                    transactions = NewMultiTransaction(String.Join(",", cli_addr))
+                                    If transactions Is Nothing Then Exit Sub
+                                    multi_cli_addr = String.Join(",", cli_addr)
+                                    transaction = ""
+                                End If
+                                frmSelectorMultipleReturn.Clear()
+                            Case "1"
+                                clienteproveedor = SelectorUnico("purchases_purchaseorder", "supplier_id", "reference", centre & " AND send_date IS NOT NULL AND status IN ('0','1') AND order_type = '1' AND id IN (SELECT L.purchase_order_id FROM purchases_purchaseorderline L WHERE L.quantity_pending > 0)", "date DESC", Traduce("selec_devolcompra"),
+                                                                     "id, reference, date, send_date, supplier_id, (SELECT S.corporate_name FROM suppliers_supplier S WHERE S.id = supplier_id) As supplier")
+                                If clienteproveedor = "" Then Exit Sub
+                                tipoentrada = "3"
+                            Case Else
+                                Exit Sub
+                        End Select
+                    End If
+                Case "3"
+                    ' A transfer in receives what a transfer out of another warehouse left in transit.
+                    If transaction_origin = "" Then
+                        transaction_origin = SelectorUnico("warehouse_transaction", "id", "reference", " AND type_of = 4 AND location_destination_id = " & My.Settings.Warehouse & " AND id IN (SELECT TR.transaction_id FROM warehouse_trace TR WHERE TR.stock_pending > 0 AND TR.destination_id IN (SELECT L.id FROM warehouse_location L WHERE L.type_of = '6'))", "date DESC", Traduce("selec_traspaso"),
+                                                               "id, type_of, reference, date, location_id, '' As location")
+                        If transaction_origin = "" Then Exit Sub
+                    End If
+                    If location_destination_id = "" Then location_destination_id = DameDato("warehouse_transaction", "location_destination_id", "id", transaction_origin)
+                Case "4"
+                    ' A transfer out serves the accepted requests of the destination warehouse.
+                    If location_destination_id = "" Then
+                        location_destination_id = SelectorUnico("warehouse_location", "id", "name", " AND type_of = '0' AND father_id IS NULL AND active = true AND id <> " & My.Settings.Warehouse, "name", Traduce("selec_almacen"), "id, reference, name")
+                        If location_destination_id = "" Then Exit Sub
+                    End If
+            End Select
+            If tipoentrada = "" Then Exit Sub
+
+            Dim frm As New frmTransaction
+            frm.transaction = transaction
+            frm.tipoentrada = tipoentrada
+            frm.clienteproveedor = clienteproveedor
+            frm.StatusClose = CBool(T("close"))
+            frm.trading_offer = trading_offer
+            frm.transaction_origin = transaction_origin
+            frm.location_destination_id = location_destination_id
+            frm.destination_address = destination_address
+            frm.transactions = transactions
+            frm.multi_cli_addr = multi_cli_addr
+            Select Case tipoentrada
+                Case "0", "3"
+                    frm.nameclipro = DameDato("suppliers_supplier", "corporate_name", "id", clienteproveedor) & " "
+                Case "1", "2"
+                    frm.nameclipro = DameDato("customers_customer", "corporate_name", "id", clienteproveedor) & " "
+            End Select
+
+            CierraMDIS()
+            AbreMDI(frm, Me)
+            Application.DoEvents()
+            frm.CargaDatos()
+            ' The panels CargaDatos shows are laid out again, as AbreMDI does when it opens a form.
+            frm.WindowState = FormWindowState.Minimized
+            frm.WindowState = FormWindowState.Maximized
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
     Private Sub CERRARToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles CERRARToolStripMenuItem1.Click
         Me.Close()
     End Sub

@@ -39,8 +39,10 @@ Partial Public Class frmTransaction
             cmdAdd2.Enabled = False
             cmdAdd3.Enabled = False
             cmdAdd4.Enabled = False
-            dgvSelector.DataSource = Nothing
+            ' The rows go first: unbinding a grid that still has rows formats its button cells
+            ' while the data columns they read are being removed.
             ds.Clear()
+            dgvSelector.DataSource = Nothing
             Select Case tipoentrada
                 Case "0" 'Recepción compra
                     If transaction <> "" Then
@@ -283,8 +285,8 @@ Partial Public Class frmTransaction
                     _select = _select & "(SELECT P.measure_id FROM products_product P WHERE P.id = product_id) As unit_of_measure_id, "
                     _select = _select & "transfer_status, request_status, "
                     _select = _select & "(SELECT P.sn FROM products_product P WHERE P.id = product_id) As sn, additional_info"
-                    _select = _select & ", COALESCE((SELECT P.weight FROM products_productpackaging P WHERE P.product_id = product_id AND P.weight_measure_id = " & My.Settings.DefaultMeasure & "),0) As peso_oculto"
-                    _select = _select & ", (SELECT COUNT(G.code) FROM products_gtincode G WHERE G.product_id = product_id) As ean_oculto"
+                    _select = _select & ", COALESCE((SELECT P.weight FROM products_productpackaging P WHERE P.product_id = warehouse_requesttransfer.product_id AND P.weight_measure_id = " & My.Settings.DefaultMeasure & "),0) As peso_oculto"
+                    _select = _select & ", (SELECT COUNT(G.code) FROM products_gtincode G WHERE G.product_id = warehouse_requesttransfer.product_id) As ean_oculto"
                     _select = _select & ", (SELECT C.alpha2_code FROM products_product P LEFT JOIN config_country C ON P.manufacture_country_id = C.id WHERE P.id = product_id) As alpha2_code_oculto"
                     _select = _select & ", (SELECT P.hazard FROM products_product P WHERE P.id = product_id) As hazard"
 

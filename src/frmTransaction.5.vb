@@ -96,7 +96,7 @@ Partial Public Class frmTransaction
                     Case "4"
                         dgvBatch.Columns(0).Visible = False
                         If dgvBatch.Rows.Count = 0 Then
-                            cmdCloseTransaction.Visible = False
+                            cmdCloseTransaction.Enabled = False
                             TLP.ColumnStyles(2).Width = 0
                         End If
                     Case "5"

@@ -100,7 +100,7 @@ Partial Public Class frmTransaction
                 CargaDSProductos()
                 ' The family and product data sets are loaded before the product dialog opens,
                 ' filtered by the row's code_bar.
-                frmProductos.filter = dgvSelector.Rows(e.RowIndex).Cells("code_bar").Value
+                frmProductos.filter = dgvSelector.Rows(e.RowIndex).Cells("code_bar").Value.ToString
                 frmProductos.ShowDialog()
             ElseIf headerText = "countrybtn" Then
                 ' The query adds a row with id 0 and sort 0 ahead of the real countries, which
@@ -256,7 +256,7 @@ Partial Public Class frmTransaction
             ElseIf headerText = "productbtn" Then
                 CargaDSFamilias()
                 CargaDSProductos()
-                frmProductos.filter = dgvSelector.Rows(e.RowIndex).Cells("code_bar").Value
+                frmProductos.filter = dgvBatch.Rows(e.RowIndex).Cells("code").Value.ToString
                 frmProductos.ShowDialog()
             End If
         Catch ex As Exception

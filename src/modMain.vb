@@ -118,6 +118,9 @@ Module modMain
             End If
         End If
 
+        symbols = DameTabla("config_measure", "id, symbol")
+        If symbols IsNot Nothing Then symbols.PrimaryKey = {symbols.Columns("id")}
+
         If TodoOK Then
             Application.Run(frmMain)
         End If
