@@ -200,7 +200,6 @@ Partial Public Class frmTransaction
 
             dgvSelector.Focus()
             AbrePistola()
-            DebugPaint(Me)
         Catch ex As Exception
         Finally
             dgvSelector.PerformLayout()
@@ -211,13 +210,6 @@ Partial Public Class frmTransaction
         End Try
     End Sub
 
-    Private Sub DebugPaint(c As Control)
-        For Each x As Control In c.Controls
-            If TypeOf x Is Label Then AddHandler x.Invalidated, Sub(o, ev) Console.WriteLine("INV " & CType(o, Control).Name & " " & Environment.StackTrace)
-            If TypeOf x Is Label Then AddHandler x.Paint, Sub(o, ev) Console.WriteLine("PAINT " & CType(o, Control).Name & " " & CType(o, Control).Size.ToString & " vis=" & CType(o, Control).Visible & " parent=" & CType(o, Control).Parent.Name)
-            DebugPaint(x)
-        Next
-    End Sub
     Private Sub InitControls()
         Try
             ' tipoentrada picks which panel's labels and UsrStockUnits control are set up.
