@@ -32,7 +32,7 @@ Public Class BaseDatosTests
         Finally
             CALRODOR.My.Settings.Company = "1"
         End Try
-        Assert.Equal("495", Val(modBD.DameDato("warehouse_batchlocation", "stock", "id", "1")).ToString)
+        Assert.Equal(CDec(BD.Valor("SELECT stock FROM warehouse_batchlocation WHERE id = 1")), CDec(Val(modBD.DameDato("warehouse_batchlocation", "stock", "id", "1"))))
         Assert.True(modBD.DameTabla("suppliers_supplier", "id").Rows.Count > 1)
     End Sub
 
