@@ -4,7 +4,7 @@
 # tiques y etiquetas, compilación y, si existen, los servicios de stubs/.
 set -e
 cd "$(dirname "$0")/.."
-PKGS="mono-complete xvfb xauth postgresql postgresql-contrib odbc-postgresql unixodbc cups cups-bsd cups-client xdg-utils xpdf"
+PKGS="mono-complete xvfb xauth openbox postgresql postgresql-contrib odbc-postgresql unixodbc cups cups-bsd cups-client xdg-utils xpdf"
 FALTAN=""
 for p in $PKGS; do dpkg -s "$p" >/dev/null 2>&1 || FALTAN="$FALTAN $p"; done
 if [ -n "$FALTAN" ]; then

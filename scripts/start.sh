@@ -13,6 +13,7 @@ fi
 export MONO_IOMAP=all LANG=es_ES.UTF-8
 cd src/bin/Debug/net48
 if [ -z "$DISPLAY" ]; then
-    exec xvfb-run -a -s "-screen 0 1280x1024x24" mono CALRODOR.exe "$@"
+    # Sin gestor de ventanas Mono no maximiza las ventanas; las de almacén piden pantalla ancha.
+    exec xvfb-run -a -s "-screen 0 1920x1080x24" sh -c 'openbox & exec mono CALRODOR.exe "$@"' sh "$@"
 fi
 exec mono CALRODOR.exe "$@"
