@@ -13,8 +13,11 @@ Public Class AlmacenTests
         End While
         Dim filas = frm.dgvStock.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells("code").Value), Function(r) CDec(r.Cells("stock").Value))
         frm.Close()
-        Assert.Equal(495D, filas("8412345000010"))
-        Assert.Equal(25.5D, filas("8412345000041"))
+        ' Otras pruebas mueven stock: lo esperado es la suma de las ubicaciones del almacén 1.
+        Dim suma As String = "WITH RECURSIVE L AS (SELECT id FROM warehouse_location WHERE id = 1 UNION ALL SELECT W.id FROM warehouse_location W JOIN L ON W.father_id = L.id) " &
+            "SELECT sum(BL.stock) FROM warehouse_batchlocation BL JOIN warehouse_batch B ON B.id = BL.batch_id WHERE BL.location_id IN (SELECT id FROM L) AND B.product_id = "
+        Assert.Equal(CDec(BD.Valor(suma & "101")), filas("8412345000010"))
+        Assert.Equal(CDec(BD.Valor(suma & "104")), filas("8412345000041"))
     End Sub
 
     <Fact>
