@@ -114,14 +114,14 @@ Partial Public Class frmTransaction
                         fields = "BL.id, BL.batch_id, B.batch, B.expiration_date, B.date, BL.location_id, " & "''" & " As location, BL.stock, BL.units, B.trading_offer"
                         ' A batch is offered only if its purchase receipt transaction is closed.
                         ' Batches with no receipt count as closed through coalesce.
-                        where = " AND coalesce((SELECT T.close FROM warehouse_trace TR LEFT JOIN warehouse_transaction T ON TR.transaction_id = T.id WHERE TR.batch_id = BL.batch_id AND TR.purchase_order_line_id IS NOT NULL),true) = true"
+                        where = " AND coalesce((SELECT T.close FROM warehouse_trace TR LEFT JOIN warehouse_transaction T ON TR.transaction_id = T.id WHERE TR.batch_id = BL.batch_id AND TR.purchase_order_line_id IS NOT NULL LIMIT 1),true) = true"
                         where += " AND B.company_id = " & My.Settings.Company & modBD.LCwhereRapido("location_id", "0") & " AND BL.stock > 0 AND B.product_id = " & dgvSelector.SelectedRows(0).Cells("product_id").Value
                         where += " AND BL.location_id IN (SELECT L.id FROM warehouse_location L WHERE L.type_of IN ('0','1','7'))"
                         where += " AND B.trading_offer = " & trading_offer
                     Case "3" 'Traslado
                         table = "warehouse_batchlocation BL LEFT JOIN warehouse_batch B ON B.id = BL.batch_id"
                         fields = "BL.id, BL.batch_id, B.batch, B.expiration_date, B.date, BL.location_id, " & "''" & " As location, BL.stock, BL.units"
-                        where = " AND coalesce((SELECT T.close FROM warehouse_trace TR LEFT JOIN warehouse_transaction T ON TR.transaction_id = T.id WHERE TR.batch_id = BL.batch_id AND TR.purchase_order_line_id IS NOT NULL),true) = true"
+                        where = " AND coalesce((SELECT T.close FROM warehouse_trace TR LEFT JOIN warehouse_transaction T ON TR.transaction_id = T.id WHERE TR.batch_id = BL.batch_id AND TR.purchase_order_line_id IS NOT NULL LIMIT 1),true) = true"
                         where += " AND B.company_id = " & My.Settings.Company & modBD.LCwhereRapido("location_id", "0") & " AND BL.stock > 0 AND B.product_id = " & dgvSelector.SelectedRows(0).Cells("product_id").Value & " AND B.supplier_id = " & dgvSelector.SelectedRows(0).Cells("supplier_id").Value
                         where += " AND BL.location_id IN (SELECT L.id FROM warehouse_location L WHERE L.type_of IN ('0','1','7'))"
                     Case "6" 'devoluciones cliente

@@ -81,7 +81,7 @@ Partial Public Class frmTransaction
 
                             query_join_batchlocation = "warehouse_batchlocation BL LEFT JOIN warehouse_batch B ON B.id = BL.batch_id"
                             fields_batchlocation = "BL.id, BL.batch_id, B.batch, B.expiration_date, B.date, BL.location_id, '' As location, BL.stock, BL.units"
-                            where_batchlocation = " AND coalesce((SELECT T.close FROM warehouse_trace TR LEFT JOIN warehouse_transaction T ON TR.transaction_id = T.id WHERE TR.batch_id = BL.batch_id AND TR.purchase_order_line_id IS NOT NULL),true) = true"
+                            where_batchlocation = " AND coalesce((SELECT T.close FROM warehouse_trace TR LEFT JOIN warehouse_transaction T ON TR.transaction_id = T.id WHERE TR.batch_id = BL.batch_id AND TR.purchase_order_line_id IS NOT NULL LIMIT 1),true) = true"
                             where_batchlocation += " AND B.company_id = " & My.Settings.Company & LCwhereRapido("location_id", "0") & " AND BL.stock > 0 AND B.product_id = " & ROW("product_id").ToString
                             where_batchlocation += " AND BL.location_id IN (SELECT L.id FROM warehouse_location L WHERE L.type_of IN ('0','1','7'))"
                             where_batchlocation += " AND B.trading_offer = " & CStr(trading_offer)

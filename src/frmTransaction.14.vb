@@ -124,7 +124,7 @@ Partial Public Class frmTransaction
                         ' A batch qualifies only if the transaction of its purchase trace is
                         ' closed, or it has no such trace. It must also have stock at this
                         ' location and match the line's product.
-                        Dim where_bl As String = " AND coalesce((SELECT T.close FROM warehouse_trace TR LEFT JOIN warehouse_transaction T ON TR.transaction_id = T.id WHERE TR.batch_id = BL.batch_id AND TR.purchase_order_line_id IS NOT NULL),true) = true" & " AND B.company_id = " & My.Settings.Company & LCwhereRapido("location_id", "0") & " AND BL.stock > 0 AND B.product_id = " & rowPedido.Item("product_id").ToString & ""
+                        Dim where_bl As String = " AND coalesce((SELECT T.close FROM warehouse_trace TR LEFT JOIN warehouse_transaction T ON TR.transaction_id = T.id WHERE TR.batch_id = BL.batch_id AND TR.purchase_order_line_id IS NOT NULL LIMIT 1),true) = true" & " AND B.company_id = " & My.Settings.Company & LCwhereRapido("location_id", "0") & " AND BL.stock > 0 AND B.product_id = " & rowPedido.Item("product_id").ToString & ""
                         'tipos validos sólo PICK y BIN
                         where_bl += " AND BL.location_id IN (SELECT L.id FROM warehouse_location L WHERE L.type_of IN ('0','1','7'))"
                         'de oferta comercial o no...
