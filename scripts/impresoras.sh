@@ -9,7 +9,8 @@ cd "$(dirname "$0")"
 export LC_ALL=C
 SALIDA=/var/spool/calrodor
 install -m 0700 cups-backend.sh /usr/lib/cups/backend/calrodor
-mkdir -p /run/cups "$SALIDA"
+# Las carpetas de las colas existen desde el principio (las pruebas las leen antes del primer trabajo).
+mkdir -p /run/cups "$SALIDA/Tiquet" "$SALIDA/Etiquetas"
 corre() { lpstat -r 2>/dev/null | grep -q "scheduler is running"; }
 if ! corre; then
     cupsd

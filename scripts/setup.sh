@@ -25,4 +25,4 @@ bash scripts/socket_stub.sh
 PORT="${CALRODOR_STUB_PORT:-8800}"
 python3 scripts/settings.py src/bin/Debug/net48/CALRODOR.exe SettingsUpgraded=True DBR=Dsn=TPC DBL=Dsn=TPV \
     "uriAPI=http://127.0.0.1:$PORT/api/" "uriUpdates=http://127.0.0.1:$PORT/updates" SocketHost=127.0.0.1 \
-    --default Company=1 Warehouse=1 Centre=1 language=es NumReg=20 NumReg2=20
+    --default Company=1 Warehouse=1 Centre=1 language=es NumReg=20 NumReg2=20 DefaultMeasure=16

@@ -536,7 +536,7 @@ Public Class frmAlmacen
 
                 ' The grid is read-only, so the expiry date is edited through a date dialog. This
                 ' only happens for products whose expires flag is not 0.
-                If dgvStock.Columns.Item(e.ColumnIndex).Name = "expiration_date" And dgvStock.SelectedRows(0).Cells("expires").Value <> 0 Then
+                If dgvStock.Columns.Item(e.ColumnIndex).Name = "expiration_date" AndAlso dgvStock.SelectedRows(0).Cells("expires").Value <> 0 Then
                     ' A batch with no expiry date opens the picker at today's date.
                     Dim fecha As DateTime = IIf(IsDBNull(dgvStock.SelectedRows(0).Cells("expiration_date").Value), Now(), dgvStock.SelectedRows(0).Cells("expiration_date").Value)
                     Dim fecha_retorno As DateTime = SelFecha(Me, "SELECCIÓN DE FECHA DE CADUCIDAD", fecha, New Date(1900, 1, 1))

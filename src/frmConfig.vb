@@ -157,9 +157,15 @@ Public Class frmConfig
             UsrPaging1.ActualizaPaginas()
             UsrPaging1.cmbPages.SelectedItem = 1
 
+            ' Mono marca una casilla solo si su valor es Boolean, no con el texto "True" de
+            ' SustituyeBoolean: las casillas leen columnas calculadas, que siguen a cada página.
+            dsUsers.Tables(0).Columns.Add("activo", GetType(Boolean), "is_active = 'True'")
+            dsUsers.Tables(0).Columns.Add("administrador", GetType(Boolean), "is_admin = 'True'")
             dgvUsers.DataSource = dsUsers.Tables(0)
-            SustituyeColumnaCheckbox(dgvUsers, "is_active", 1, "Activo")
-            SustituyeColumnaCheckbox(dgvUsers, "is_admin", 2, "Administrador")
+            SustituyeColumnaCheckbox(dgvUsers, "activo", 1, "Activo")
+            SustituyeColumnaCheckbox(dgvUsers, "administrador", 2, "Administrador")
+            dgvUsers.Columns("is_active").Visible = False
+            dgvUsers.Columns("is_admin").Visible = False
 
             FormatoColumnas(dgvUsers)
 

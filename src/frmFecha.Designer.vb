@@ -12,13 +12,15 @@ Partial Class frmFecha
         Me.lblMensaje.Font = New System.Drawing.Font("Segoe UI", 14.0!)
         Me.lblMensaje.Size = New System.Drawing.Size(420, 50)
         Me.lblMensaje.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.Calendario.Location = New System.Drawing.Point(20, 60)
+        ' Con la letra por defecto, Mono deja las filas de los días en unos 10 px y no se ven.
+        Me.Calendario.Font = New System.Drawing.Font("Segoe UI", 12.0!)
+        Me.Calendario.Location = New System.Drawing.Point(86, 60)
         Me.Calendario.MaxSelectionCount = 1
-        Me.cmdOK.Location = New System.Drawing.Point(20, 250)
+        Me.cmdOK.Location = New System.Drawing.Point(20, 270)
         Me.cmdOK.Size = New System.Drawing.Size(180, 50)
-        Me.cmdCancel.Location = New System.Drawing.Point(220, 250)
+        Me.cmdCancel.Location = New System.Drawing.Point(220, 270)
         Me.cmdCancel.Size = New System.Drawing.Size(180, 50)
-        Me.ClientSize = New System.Drawing.Size(420, 320)
+        Me.ClientSize = New System.Drawing.Size(420, 340)
         Me.Controls.Add(Me.lblMensaje)
         Me.Controls.Add(Me.Calendario)
         Me.Controls.Add(Me.cmdOK)

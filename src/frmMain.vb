@@ -55,13 +55,14 @@ Public Class frmMain
             For Each item As ToolStripMenuItem In New ToolStripMenuItem() {TPVToolStripMenuItem1, ClientesToolStripMenuItem1, ToolsMenuTPV}
                 item.Visible = Not almacen
             Next
+            ' Cada modo da las teclas solo a sus entradas: las ocultas también las tomarían.
             SesionToolStripMenuItem.ShortcutKeys = Keys.F1
-            EntradaAlmacénToolStripMenuItem.ShortcutKeys = Keys.F2
-            SalidaAlmacénToolStripMenuItem.ShortcutKeys = Keys.F3
-            MovimientoAlmacénToolStripMenuItem.ShortcutKeys = Keys.F4
-            ConsultaToolStripMenuItem.ShortcutKeys = Keys.F5
-            TPVToolStripMenuItem1.ShortcutKeys = Keys.F2
-            ClientesToolStripMenuItem1.ShortcutKeys = Keys.F3
+            EntradaAlmacénToolStripMenuItem.ShortcutKeys = If(almacen, Keys.F2, Keys.None)
+            SalidaAlmacénToolStripMenuItem.ShortcutKeys = If(almacen, Keys.F3, Keys.None)
+            MovimientoAlmacénToolStripMenuItem.ShortcutKeys = If(almacen, Keys.F4, Keys.None)
+            ConsultaToolStripMenuItem.ShortcutKeys = If(almacen, Keys.F5, Keys.None)
+            TPVToolStripMenuItem1.ShortcutKeys = If(almacen, Keys.None, Keys.F2)
+            ClientesToolStripMenuItem1.ShortcutKeys = If(almacen, Keys.None, Keys.F3)
         Catch ex As Exception
         End Try
     End Sub
@@ -215,9 +216,9 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Lets the user pick an open transaction of the given kinds of this warehouse, or create one
-    ''' with the selector's NUEVO, asks for the kind and partner of one that has none yet, and opens
-    ''' it in frmTransaction.
+    ''' Lets the user pick a transaction of the given kinds of this warehouse (open ones first; a
+    ''' closed one opens read-only), or create one with the selector's NUEVO, asks for the kind and
+    ''' partner of one that has none yet, and opens it in frmTransaction.
     ''' </summary>
     Private Sub AbreTransaccion(tipo As clsTipos.TiposNuevo, types_of As String, texto As String)
         Try
@@ -227,7 +228,7 @@ Public Class frmMain
                 "(SELECT E.name || ' ' || E.first_surname || ' ' || E.second_surname FROM staff_employee E WHERE E.id = warehouse_transaction.who_id) As usuario, " &
                 "(SELECT COUNT(*) FROM warehouse_trace TR WHERE TR.transaction_id = warehouse_transaction.id) As num_trazas, " &
                 "CASE WHEN (SELECT COUNT(*) FROM warehouse_trace TR WHERE TR.transaction_id = warehouse_transaction.id) = 0 THEN 1 ELSE 0 END As eliminable, trading_offer"
-            Dim id As String = SelectorUnico("warehouse_transaction", "id", "reference", " AND close = false AND type_of IN (" & types_of & ") AND location_id = " & My.Settings.Warehouse, "date DESC", texto, _select, tipo)
+            Dim id As String = SelectorUnico("warehouse_transaction", "id", "reference", " AND type_of IN (" & types_of & ") AND location_id = " & My.Settings.Warehouse, "close, date DESC", texto, _select, tipo)
             If id = "" Then Exit Sub
             Dim T As DataRow = DameRow("warehouse_transaction", "*", "id", id)
             If T Is Nothing Then Exit Sub
@@ -285,6 +286,8 @@ Public Class frmMain
                                 Else
                                     transactions = NewMultiTransaction(String.Join(",", cli_addr))
                                     If transactions Is Nothing Then Exit Sub
+                                    ' Each customer and address has its own now: this one would stay empty.
+                                    BorraTransaction(id)
                                     multi_cli_addr = String.Join(",", cli_addr)
                                     transaction = ""
                                 End If

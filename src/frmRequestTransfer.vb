@@ -158,7 +158,7 @@ Public Class frmRequestTransfer
     ''' Setting SelectedValue raises SelectedValueChanged, which reloads stock, requests and
     ''' products for that warehouse.
     ''' </summary>
-    Public Sub SeleccionAlmacenOrigen(ByVal location_origin_id As String)
+    Public Sub SeleccionAlmacenOrigen(ByVal location_origin_id As Integer)
         Try
             If cmbAlmacenOrigen.Items.Count > 0 Then
                 cmbAlmacenOrigen.SelectedValue = location_origin_id
@@ -167,7 +167,7 @@ Public Class frmRequestTransfer
         End Try
     End Sub
 
-    Public Sub SeleccionProducto(ByVal product_id As String)
+    Public Sub SeleccionProducto(ByVal product_id As Integer)
         Try
             If cmbProduct.Items.Count > 0 Then
                 cmbProduct.SelectedValue = product_id

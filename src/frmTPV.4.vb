@@ -130,6 +130,9 @@ Partial Public Class frmTPV
                     j = j + 1
                 Next
             Else
+                ' Un tique sin líneas no tiene importes ni se cobra.
+                CalcBase = 0 : CalcTax = 0 : CalcRecargo = 0 : CalcDiscount = 0 : CalcTotal = 0
+                cmdPago.Enabled = False
                 If modBD.DameTipoDescuentoGlobal(number) = 0 Then
                     cmdDescuentoGlobal.Text = "Descuento" & vbCrLf & "Global" & vbCrLf & FormatPercent(0.0, 2)
                 Else

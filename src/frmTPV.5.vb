@@ -122,7 +122,7 @@ Partial Public Class frmTPV
             Ticket.AddHeaderLine(DameDomicilio("company_company", empresa.Rows(0).Item("id"), False))
             Ticket.AddHeaderLine(centro.Rows(0).Item("name").ToString & " " & centro.Rows(0).Item("street_name").ToString)
 
-            Ticket.AddSubHeaderLine(empresa.Rows(0).Item("corporate_name").ToString & " - Ticket # " & "1")
+            Ticket.AddSubHeaderLine(empresa.Rows(0).Item("corporate_name").ToString & " - Ticket # " & TicketActivo)
             Ticket.AddSubHeaderLine(Date.Now.ToShortDateString & " " & Date.Now.ToShortTimeString)
 
             Ticket.AddItem("CANT.", "ARTÍCULO", "TOTAL", "")

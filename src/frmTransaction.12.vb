@@ -541,13 +541,13 @@ Partial Public Class frmTransaction
                 If MsgConfirma(Me, Traduce("export_parcial") & vbNewLine & Traduce("seguro"), Nothing, False) Then
                     Dim opt As String = SelectorOpciones(Me, {"EXCEL", "PDF"}, "", Nothing, False, Nothing)
                     If opt <> "" Then
-                        GridAExcel(dgvSelector, opt = "1", False)
+                        GridAExcel(dgvSelector, "", opt = "1")
                     End If
                 End If
             Else
                 Dim opt As String = SelectorOpciones(Me, {"EXCEL", "PDF"}, "", Nothing, False, Nothing)
                 If opt <> "" Then
-                    GridAExcel(dgvSelector, opt = "1", False)
+                    GridAExcel(dgvSelector, "", opt = "1")
                 End If
 
             End If

@@ -177,8 +177,10 @@ Partial Public Class frmTransaction
                         rowNew("id") = 0
                         rowNew("name") = Traduce("todas")
                         setUB.Tables(0).Rows.Add(rowNew)
+                        ' "Todas" va la primera (frmTransaction.4 filtra por las demás posiciones).
+                        setUB.Tables(0).Columns.Add("todas_oculto", GetType(Boolean), "id = 0")
                     End If
-                    combo.DataSource = New DataView(setUB.Tables(0), "", "name", DataViewRowState.CurrentRows)
+                    combo.DataSource = New DataView(setUB.Tables(0), "", IIf(todos, "todas_oculto DESC, name", "name"), DataViewRowState.CurrentRows)
                     combo.DisplayMember = "name"
                     combo.ValueMember = "id"
 
@@ -197,8 +199,10 @@ Partial Public Class frmTransaction
                         rowNew("id") = 0
                         rowNew("name") = Traduce("todas")
                         setUB.Tables(0).Rows.Add(rowNew)
+                        ' "Todas" va la primera (frmTransaction.4 filtra por las demás posiciones).
+                        setUB.Tables(0).Columns.Add("todas_oculto", GetType(Boolean), "id = 0")
                     End If
-                    combo.DataSource = New DataView(setUB.Tables(0), "", "name", DataViewRowState.CurrentRows)
+                    combo.DataSource = New DataView(setUB.Tables(0), "", IIf(todos, "todas_oculto DESC, name", "name"), DataViewRowState.CurrentRows)
                     combo.DisplayMember = "name"
                     combo.ValueMember = "id"
             End Select

@@ -209,7 +209,9 @@ Partial Module modBD
                 sqlCmd1 = "UPDATE products_product "
                 sqlCmd1 += "SET hazard = true "
                 sqlCmd1 += "WHERE id = " & product_id
-                sqlCmd2 = "INSERT INTO products_product_type_hazard "
+                ' The product keeps exactly the ticked classes: its rows are replaced.
+                sqlCmd2 = "DELETE FROM products_product_type_hazard WHERE product_id = " & product_id & "; "
+                sqlCmd2 += "INSERT INTO products_product_type_hazard "
                 sqlCmd2 += "(product_id, typehazard_id) "
                 sqlCmd2 += "VALUES "
                 For Each peligro In peligros.Split(",")

@@ -38,7 +38,9 @@ Partial Module modBD
                     sqlInsertTrace += "; SELECT currval(pg_get_serial_sequence('warehouse_trace','id'))"
 
                     ' The destination lookup above runs outside this transaction. It only decides
-                    ' between the UPDATE and the INSERT below.
+                    ' between the UPDATE and the INSERT below. StatusRequest reads outside it too, so
+                    ' the request's status is worked out before it begins, as ExpedicionMercancia does.
+                    Dim status_request As Integer = If(tipoentrada = "5", StatusRequest(CInt(idrequest), quantity_stock, False), 0)
                     myTrans = conR.BeginTransaction
                     cmd.Connection = conR
                     cmd.Transaction = myTrans
@@ -122,9 +124,9 @@ Partial Module modBD
                         sqlUpdateDelivery += "WHERE id = " & idrequest
 
                         sqlUpdateRequest = "UPDATE warehouse_requesttransfer "
-                        ' StatusRequest is called while the strings are being built. At that point
-                        ' the quantity_received update below has not yet run in this transaction.
-                        sqlUpdateRequest += "SET transfer_status = " & StatusRequest(CInt(idrequest), quantity_stock, False) & " "
+                        ' StatusRequest ran before the quantity_received update below, so it adds
+                        ' this delivery itself.
+                        sqlUpdateRequest += "SET transfer_status = " & status_request & " "
                         sqlUpdateRequest += "WHERE id = " & idrequest
 
                         sqlUpdateTrace = "UPDATE warehouse_trace "

@@ -1019,7 +1019,7 @@ Module modFunc
                     Dim where As String = " AND batch_id = " & DGV.SelectedRows(0).Cells("batch_id").Value.ToString & " AND location_id = " & DGV.SelectedRows(0).Cells("location_id").Value.ToString
                     Visualizador(frmParent, "warehouse_batchserialnumber", where, "S/N ", "serialnumber", _select)
                 Case "warehouse_batchlocation BL LEFT JOIN warehouse_batch B ON BL.batch_id = B.id/batch"
-                    Visualizador(frmParent, "warehouse_batchlocation", " AND batch_id = '" & DGV.SelectedRows(0).Cells("batch_id").Value.ToString & "'", "Lote " & DGV.SelectedRows(0).Cells("batch").Value.ToString, "batch", "location_id, '' as location, units, stock")
+                    Visualizador(frmParent, "warehouse_batchlocation", " AND batch_id = '" & DGV.SelectedRows(0).Cells("batch_id").Value.ToString & "'", "Lote " & DGV.SelectedRows(0).Cells("batch").Value.ToString, "location", "location_id, (SELECT L.name FROM warehouse_location L WHERE L.id = location_id) As location, units, stock")
             End Select
             Cursor.Current = Cursors.Default
 

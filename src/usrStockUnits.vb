@@ -89,6 +89,18 @@ Public Class usrStockUnits
         RaiseEvent _ChangeUnits()
     End Sub
 
+    ''' <summary>
+    ''' En Mono, tras un valor que pone el programa sin cambiar el texto (CambiaTipo, PonValor), la
+    ''' casilla no toma por tecleado el cambio siguiente y Value seguiría con el valor anterior. Un
+    ''' texto distinto del valor, con la casilla en uso, es del usuario: se marca como tecleado.
+    ''' </summary>
+    Private Shared ReadOnly Tecleado As Reflection.PropertyInfo = GetType(UpDownBase).GetProperty("UserEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+    Private Sub Cantidad_TextChanged(sender As Object, e As EventArgs) Handles Stock.TextChanged, Units.TextChanged
+        Dim n As NumericUpDown = sender
+        If n.ContainsFocus AndAlso Not Tecleado.GetValue(n) AndAlso n.Text <> n.Value.ToString("F" & n.DecimalPlaces) Then Tecleado.SetValue(n, True)
+    End Sub
+
     Private Sub Cantidad_Enter(sender As Object, e As EventArgs) Handles Stock.Enter, Units.Enter
         CType(sender, NumericUpDown).BackColor = ColorFocusTxt
     End Sub

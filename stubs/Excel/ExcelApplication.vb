@@ -7,6 +7,7 @@
 ' fondo) y por columnas (formato de número, ancho), que es como GridAExcel los pone, y el PDF los
 ' usa. Al hacerse visible, cada libro se escribe en un CSV (Libro1.csv en la carpeta temporal) que
 ' se abre con xdg-open si lo hay; ExportAsFixedFormat escribe un PDF de las celdas (PdfHoja.vb).
+Imports System.Globalization
 Imports System.IO
 Imports System.Runtime.InteropServices
 
@@ -91,6 +92,10 @@ Namespace Excel
                 Return New Range(Me, fila, columna, fila, columna)
             End Get
             Set(value As Object)
+                ' Como Excel, un texto con forma de número (con punto decimal, sea cual sea el idioma)
+                ' se guarda como número; la hoja lo escribe con el separador del idioma.
+                Dim numero As Double
+                If TypeOf value Is String AndAlso Double.TryParse(CStr(value), NumberStyles.Float, CultureInfo.InvariantCulture, numero) Then value = numero
                 Valores(New Point(columna, fila)) = value
             End Set
         End Property

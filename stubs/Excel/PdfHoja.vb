@@ -72,8 +72,8 @@ Namespace Excel
                         End If
                         Dim texto As String = hoja.Texto(f, c)
                         Dim num As Double
-                        Dim esNumero As Boolean = Double.TryParse(texto, NumberStyles.Float, CultureInfo.InvariantCulture, num)
-                        If esNumero AndAlso hoja.Formato.ContainsKey(c) Then texto = num.ToString(hoja.Formato(c), CultureInfo.InvariantCulture)
+                        Dim esNumero As Boolean = Double.TryParse(texto, NumberStyles.Float, CultureInfo.CurrentCulture, num)
+                        If esNumero AndAlso hoja.Formato.ContainsKey(c) Then texto = num.ToString(hoja.Formato(c), CultureInfo.CurrentCulture)
                         If texto <> "" Then
                             Dim largo As Double = texto.Length * tam * 0.5
                             Dim tx As Double = x + 2 * escala

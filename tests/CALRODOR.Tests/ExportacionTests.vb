@@ -22,10 +22,10 @@ Public Class ExportacionTests
     End Function
 
     <Fact>
-    Public Sub GridAExcel_LaHojaLlevaTituloYSoloLasColumnasVisiblesConPuntoDecimal()
+    Public Sub GridAExcel_LaHojaLlevaTituloYSoloLasColumnasVisiblesConLosNumerosEnElIdioma()
         File.Delete(Csv)
         modFunc.GridAExcel(Rejilla({"X", "8410000000011", 7, "Leche, entera", 1.5D}, {"X", "8410000000028", 8, "Café", 12D}), "Stock de prueba")
-        Assert.Equal({"Stock de prueba;;", ";;", "Código;Descripción;Stock", "8410000000011;Leche, entera;1.5", "8410000000028;Café;12"},
+        Assert.Equal({"Stock de prueba;;", ";;", "Código;Descripción;Stock", "8410000000011;Leche, entera;1,5", "8410000000028;Café;12"},
                      File.ReadAllLines(Csv))
     End Sub
 
@@ -52,7 +52,7 @@ Public Class ExportacionTests
         File.Delete(pdf) ' la carpeta del programa es aquí la del testhost
         Assert.StartsWith("%PDF-1.4", texto)
         Assert.Contains("/Count 1 ", texto)
-        For Each celda As String In {"(Stock de prueba)", "(Código)", "(Leche \(1 L\))", "(1.5)"}
+        For Each celda As String In {"(Stock de prueba)", "(Código)", "(Leche \(1 L\))", "(1,5)"}
             Assert.Contains(celda & " Tj", texto)
         Next
         Assert.DoesNotContain("(7) Tj", texto)
