@@ -164,8 +164,6 @@ Public Class frmConfig
             dgvUsers.DataSource = dsUsers.Tables(0)
             SustituyeColumnaCheckbox(dgvUsers, "activo", 1, "Activo")
             SustituyeColumnaCheckbox(dgvUsers, "administrador", 2, "Administrador")
-            dgvUsers.Columns("is_active").Visible = False
-            dgvUsers.Columns("is_admin").Visible = False
 
             FormatoColumnas(dgvUsers)
 
@@ -656,6 +654,12 @@ Public Class frmConfig
         Catch ex As Exception
 
         End Try
+    End Sub
+
+    Private Sub dgvUsers_ColumnAdded(sender As Object, e As DataGridViewColumnEventArgs) Handles dgvUsers.ColumnAdded
+        ' Los textos de las casillas (CargaUsuarios) no se ven, tampoco cuando Mono vuelve a crear
+        ' las columnas al pasar la rejilla de una pestaña a otra.
+        If e.Column.DataPropertyName = "is_active" Or e.Column.DataPropertyName = "is_admin" Then e.Column.Visible = False
     End Sub
 
     Private Sub dgvUsers_ColumnHeaderMouseClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvUsers.ColumnHeaderMouseClick

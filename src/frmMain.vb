@@ -318,6 +318,9 @@ Public Class frmMain
             End Select
             If tipoentrada = "" Then Exit Sub
 
+            ' The open windows close first: closing the configuration with changes ends the program.
+            CierraMDIS()
+            If IsDisposed Then Exit Sub
             Dim frm As New frmTransaction
             frm.transaction = transaction
             frm.tipoentrada = tipoentrada
@@ -336,7 +339,6 @@ Public Class frmMain
                     frm.nameclipro = DameDato("customers_customer", "corporate_name", "id", clienteproveedor) & " "
             End Select
 
-            CierraMDIS()
             AbreMDI(frm, Me)
             Application.DoEvents()
             frm.CargaDatos()

@@ -946,6 +946,8 @@ Module modFunc
                 If child.Name = frm.Name Then Exit Sub
                 child.Close()
             Next
+            ' Closing the configuration with changes ends the program (Application.Exit).
+            If contenedor.IsDisposed Then Exit Sub
 
             frm.MdiParent = contenedor
             ' Sin Dock: la ventana hija se maximiza y ya llena el contenedor; en Mono, Dock Fill y
