@@ -33,6 +33,25 @@ Public Class AlmacenTests
     End Sub
 
     <Fact>
+    Public Sub Solicitud_DesdeLaConsultaGuardaElOrigenElProductoYLaCantidadTecleada()
+        BD.Conecta()
+        modMain.ModoTrabajo = clsTipos.ModosTrabajo.Almacen
+        modMain.Session.employee_id = 1
+        BD.Principal().CargaRequestTransfer("20", "103")
+        Dim frm As frmRequestTransfer = CALRODOR.My.MyProject.Forms.frmRequestTransfer
+        frm.UsrStockUnits1.Stock.Focus()
+        frm.UsrStockUnits1.Stock.Text = "3"
+        Dim antes As Integer = BD.Valor("SELECT max(id) FROM warehouse_requesttransfer")
+        BD.Atendiendo(Sub() frm.cmdAdd.PerformClick(), Sub(f) If TypeOf f Is frmConfirma Then CType(f, frmConfirma).cmdOK.PerformClick())
+        frm.Close()
+        Dim id As Integer = BD.Valor("SELECT max(id) FROM warehouse_requesttransfer")
+        Dim guardada As String = BD.Valor("SELECT location_origin_id || ' ' || product_id || ' ' || quantity FROM warehouse_requesttransfer WHERE id = " & id).ToString
+        modBD.DeleteRequestTransfer(id)
+        Assert.True(id > antes)
+        Assert.Equal("20 103 3.000", guardada)
+    End Sub
+
+    <Fact>
     Public Sub PeticionRecibida_SeApruebaOSeRechaza()
         BD.Conecta()
         modBD.InsertRequestTransfer(5, 1, 20, 101, "", 1)
@@ -52,4 +71,63 @@ Public Class AlmacenTests
         Assert.Equal(New Date(2027, 1, 5), CDate(BD.Valor("SELECT expiration_date FROM warehouse_batch WHERE id = 4")).Date)
         modBD.ChangeExpirationDate(4, antes)
     End Sub
+    Private Shared Sub DobleClic(frm As frmAlmacen, columna As String)
+        GetType(frmAlmacen).GetMethod("dgvStock_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.dgvStock, New DataGridViewCellEventArgs(frm.dgvStock.Columns(columna).Index, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub Consulta_DobleClicEnLotesYTrazasYBusquedaEnLaVentanaDelLote()
+        BD.Conecta()
+        modMain.ModoTrabajo = clsTipos.ModosTrabajo.Almacen
+        Dim frm As New frmAlmacen
+        frm.Show()
+        Application.DoEvents()
+        frm.cmdStock.PerformClick()
+        Dim filas As New List(Of Integer)
+        Dim visto As Boolean = False
+        Dim avisos As Integer = BD.Atendiendo(Sub()
+                                               DobleClic(frm, "batch")
+                                               frm.cmdTraces.PerformClick()
+                                               DobleClic(frm, "date")
+                                           End Sub,
+                                           Sub(f)
+                                               Dim v = TryCast(f, frmVisualizador)
+                                               If v Is Nothing OrElse visto Then Exit Sub
+                                               visto = True
+                                               For Each texto In {"zz", BD.Valor("SELECT name FROM warehouse_location WHERE id = " & frm.dgvStock.Rows(0).Cells("location_id").Value.ToString).ToString}
+                                                   v.txtBusqueda.Text = texto
+                                                   filas.Add(v.dgvVisualizador.Rows.Count)
+                                               Next
+                                               v.Close()
+                                           End Sub)
+        frm.Close()
+        Assert.Equal(0, avisos)
+        Assert.Equal(0, filas(0))
+        Assert.True(filas(1) > 0)
+    End Sub
+
+    <Fact>
+    Public Sub SelFecha_ElCalendarioMuestraLasSemanasYDevuelveLaFecha()
+        Dim franjas As Integer = 0
+        Dim fecha As Date
+        BD.Atendiendo(Sub() fecha = modFunc.SelFecha(New Form, "CADUCIDAD", #3/31/2027#),
+                   Sub(f)
+                       Dim sel = TryCast(f, frmFecha)
+                       If sel Is Nothing Then Exit Sub
+                       ' Franjas de filas con tinta oscura: la del título, las seis semanas y la de hoy.
+                       Using bmp As New Drawing.Bitmap(sel.Calendario.Width, sel.Calendario.Height)
+                           sel.Calendario.DrawToBitmap(bmp, New Drawing.Rectangle(Drawing.Point.Empty, bmp.Size))
+                           Dim antes As Boolean = False
+                           For y As Integer = 0 To bmp.Height - 1
+                               Dim tinta As Boolean = Enumerable.Range(0, bmp.Width).Any(Function(x) bmp.GetPixel(x, y).GetBrightness < 0.4)
+                               If tinta And Not antes Then franjas += 1
+                               antes = tinta
+                           Next
+                       End Using
+                       sel.cmdOK.PerformClick()
+                   End Sub)
+        Assert.True(franjas >= 7, "franjas: " & franjas)
+        Assert.Equal(#3/31/2027#, fecha)
+    End Sub
+
 End Class

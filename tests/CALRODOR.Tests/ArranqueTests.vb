@@ -51,6 +51,21 @@ Public Class ArranqueTests
     End Sub
 
     <Fact>
+    Public Sub PreparaBotones_CadaModoDaLasTeclasASusEntradas()
+        Dim frmMain As frmMain = CALRODOR.My.MyProject.Forms.frmMain
+        Try
+            modMain.ModoTrabajo = clsTipos.ModosTrabajo.TPV
+            frmMain.PreparaBotones()
+            Assert.Equal({Keys.F2, Keys.F3, Keys.None, Keys.None}, {frmMain.TPVToolStripMenuItem1.ShortcutKeys, frmMain.ClientesToolStripMenuItem1.ShortcutKeys, frmMain.EntradaAlmacénToolStripMenuItem.ShortcutKeys, frmMain.SalidaAlmacénToolStripMenuItem.ShortcutKeys})
+            modMain.ModoTrabajo = clsTipos.ModosTrabajo.Almacen
+            frmMain.PreparaBotones()
+            Assert.Equal({Keys.None, Keys.None, Keys.F2, Keys.F3}, {frmMain.TPVToolStripMenuItem1.ShortcutKeys, frmMain.ClientesToolStripMenuItem1.ShortcutKeys, frmMain.EntradaAlmacénToolStripMenuItem.ShortcutKeys, frmMain.SalidaAlmacénToolStripMenuItem.ShortcutKeys})
+        Finally
+            modMain.ModoTrabajo = clsTipos.ModosTrabajo.Almacen
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Hash_EsPbkdf2EnBase64()
         ' PBKDF2-HMAC-SHA1("secreto", "salsalsal", 1000), 20 bytes, calculado aparte
         Assert.Equal("l1l8/T8HiIOf3oN9QMXS0M8IPQE=", modHash.Hash("secreto", "salsalsal", 1000))

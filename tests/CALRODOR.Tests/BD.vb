@@ -23,4 +23,40 @@ Public Module BD
             Return c.ExecuteScalar()
         End Using
     End Function
+
+    ''' <summary>
+    ''' Mientras dura accion, pasa por atiende cada ventana que se ve y cierra los avisos (MsgBox),
+    ''' que cuenta. Dos temporizadores: Mono no vuelve a lanzar uno mientras su Tick sigue en marcha.
+    ''' </summary>
+    Public Function Atendiendo(accion As Action, Optional atiende As Action(Of Form) = Nothing) As Integer
+        Dim avisos As Integer = 0
+        Dim ventanas = Function() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToArray
+        Using tmr As New Timer With {.Interval = 100}, tmrAvisos As New Timer With {.Interval = 100}
+            AddHandler tmrAvisos.Tick, Sub()
+                                           For Each f As Form In ventanas().Where(Function(v) v.GetType.Name = "MessageBoxForm")
+                                               avisos += 1
+                                               f.Close()
+                                           Next
+                                       End Sub
+            AddHandler tmr.Tick, Sub()
+                                     For Each f As Form In ventanas().Where(Function(v) v.GetType.Name <> "MessageBoxForm")
+                                         atiende?.Invoke(f)
+                                     Next
+                                 End Sub
+            tmr.Start()
+            tmrAvisos.Start()
+            accion()
+        End Using
+        Return avisos
+    End Function
+
+    ''' <summary>frmMain mostrado, como tras el arranque (su inicio de sesión se cierra solo).</summary>
+    Public Function Principal() As frmMain
+        Dim frm As frmMain = CALRODOR.My.MyProject.Forms.frmMain
+        Atendiendo(Sub()
+                       frm.Show()
+                       Application.DoEvents()
+                   End Sub, Sub(f) If TypeOf f Is frmLogin Then f.Close())
+        Return frm
+    End Function
 End Module

@@ -134,7 +134,6 @@ Public Class ClientesTests
         frm.cmdAdd.PerformClick()
         Assert.Equal("España", frm.cmbPais.Text)
         frm.txtNotas.Text = notas
-        frm.cmbTipoCalle.SelectedIndex = 1
         Assert.Equal(Traduce("falta_tipo_IF"), Guarda(frm))
         frm.cmbTipoIF.SelectedValue = 1
         Assert.Equal(Traduce("numero_identificacion_no_valido"), Guarda(frm))
@@ -162,9 +161,12 @@ Public Class ClientesTests
         Assert.Equal(0L, CLng(BD.Valor("SELECT COUNT(*) FROM customers_customernewtmp WHERE notes = '" & notas & "'", modMain.conL)))
 
         frm.cmbPais.SelectedIndex = 1
-        Assert.Equal("OK", Guarda(frm))
+        Dim guardado As String = ""
+        Assert.Equal(0, BD.Atendiendo(Sub() guardado = Guarda(frm)))
+        Assert.Equal("OK", guardado)
         Assert.Equal("Luz Ibáñez ", BD.Valor("SELECT corporate_name FROM customers_customernewtmp WHERE notes = '" & notas & "' AND human", modMain.conL))
-        Assert.Equal("87654321X", BD.Valor("SELECT tax_identification_number FROM customers_customer WHERE notes = '" & notas & "' AND human AND country_id = 1"))
+        ' Sin tipo de calle elegido: se guarda sin él y se sincroniza igual.
+        Assert.Equal("87654321X ", BD.Valor("SELECT tax_identification_number || ' ' || street_type FROM customers_customer WHERE notes = '" & notas & "' AND human AND country_id = 1"))
         Assert.True(frm.txtBusqueda.Visible)
         frm.Close()
     End Sub

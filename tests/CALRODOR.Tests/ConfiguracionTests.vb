@@ -54,7 +54,7 @@ Public Class ConfiguracionTests
     End Function
 
     ''' <summary>Contenido del trabajo que llega a la cola del tique tras accion (espera hasta 15 s).</summary>
-    Private Function TrabajoNuevo(accion As Action) As Byte()
+    Friend Shared Function TrabajoNuevo(accion As Action) As Byte()
         Dim antes As New HashSet(Of String)(Directory.GetFiles(ColaTiquet))
         accion()
         Dim fin As Date = Now.AddSeconds(15)

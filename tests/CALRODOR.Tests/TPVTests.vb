@@ -121,6 +121,37 @@ Public Class TPVTests
     End Sub
 
     <Fact>
+    Public Sub TiqueNuevo_SinLineasNoSeCobra()
+        Dim f = AbreTicketConTornillos()
+        Try
+            Assert.True(f.cmdPago.Enabled)
+            f.cmdAddTicket.PerformClick()
+            Espera(100)
+            Assert.False(f.cmdPago.Enabled)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeTiquet_LlevaElNumeroDelTique()
+        Dim f = AbreTicketConTornillos()
+        modMain.TiquetPrinterSettings.myPrinterSettings = New Drawing.Printing.PrinterSettings With {.PrinterName = "Tiquet"}
+        CALRODOR.My.Settings.TicketCharNum = 40
+        Dim ps As String = IO.Path.GetTempFileName()
+        Try
+            IO.File.WriteAllBytes(ps, ConfiguracionTests.TrabajoNuevo(Sub() f.ImprimeTiquet()))
+            ' El texto del PostScript, con ghostscript (lo instala CUPS).
+            Dim gs As New ProcessStartInfo("gs", "-q -dSAFER -dBATCH -dNOPAUSE -sDEVICE=txtwrite -o - " & ps) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Assert.Contains("Ticket # " & Ticket, Process.Start(gs).StandardOutput.ReadToEnd())
+        Finally
+            modMain.TiquetPrinterSettings.myPrinterSettings = Nothing
+            IO.File.Delete(ps)
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Escaner_AñadeLaLineaConElPrecioDeLaTarifaYUnCodigoDesconocidoNada()
         Dim f = AbreTicketConTornillos()
         Try
