@@ -85,6 +85,28 @@ Public Class ConfiguracionTests
         Assert.Equal(10, frm.dgvUsers.Rows.Count)
         frm.UsrPaging1.cmbPages.SelectedItem = 2
         Assert.Equal(CInt(BD.Valor("SELECT COUNT(*) FROM users_user")) - 10, frm.dgvUsers.Rows.Count)
+        ' Las casillas llevan el valor de cada usuario (Mono solo marca un Boolean) y no su texto.
+        Assert.False(frm.dgvUsers.Columns("is_admin").Visible)
+        Dim admin As DataGridViewColumn = frm.dgvUsers.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.HeaderText = "Administrador")
+        For Each fila As DataGridViewRow In frm.dgvUsers.Rows
+            Assert.Equal(CStr(fila.Cells("is_admin").Value) = "True", fila.Cells(admin.Index).Value)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Application.Exit deja en la cola WM_QUIT, que aquí no tienen bucle que terminar: los recogen
+    ''' bucles modales (cada uno acaba al instante) para que no cierren los diálogos siguientes.
+    ''' </summary>
+    Private Shared Sub RecogeSalida()
+        For i As Integer = 1 To 5
+            Dim t0 As Date = Now
+            Using f As New Form, tmr As New Timer With {.Interval = 300}
+                AddHandler tmr.Tick, Sub() f.Close()
+                tmr.Start()
+                f.ShowDialog()
+            End Using
+            If (Now - t0).TotalMilliseconds > 250 Then Exit For
+        Next
     End Sub
 
     <Fact>
@@ -111,17 +133,7 @@ Public Class ConfiguracionTests
             frm.Close()
         End Using
         Dim abiertas As Integer = Application.OpenForms.Count
-        ' Application.Exit deja en la cola WM_QUIT, que aquí no tienen bucle que terminar: los recogen
-        ' bucles modales (cada uno acaba al instante) para que no cierren los diálogos siguientes.
-        For i As Integer = 1 To 5
-            Dim t0 As Date = Now
-            Using f As New Form, tmr As New Timer With {.Interval = 300}
-                AddHandler tmr.Tick, Sub() f.Close()
-                tmr.Start()
-                f.ShowDialog()
-            End Using
-            If (Now - t0).TotalMilliseconds > 250 Then Exit For
-        Next
+        RecogeSalida()
         Try
             Assert.Equal(0, abiertas)
             s.Reload()
@@ -134,6 +146,41 @@ Public Class ConfiguracionTests
         Finally
             s.Warehouse = 1 : s.NumReg = antes(0) : s.TicketCharNum = antes(1) : s.uriAPI = antes(2) : s.PrintSale = antes(3)
             s.Save()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GuardaConfiguracion_ConCambiosYOtraEntradaDelMenuCierraElProgramaSinAvisos()
+        Dim s = CALRODOR.My.Settings
+        Dim venta As Boolean = s.PrintSale
+        modMain.Session.employee_id = 1
+        Dim t As Integer = BD.Valor("INSERT INTO warehouse_transaction (reference, type_of, date, close, company_id, location_id, who_id, supplier_id) VALUES ('WHT/I/PRUEBA', 0, now() + interval '1 day', false, 1, 1, 1, 2) RETURNING id")
+        AbreConfiguracion()
+        modMain.Session.Session = True
+        modBD.EstadoSesion()
+        frm.cmdWarehouse.PerformClick()
+        frm.chkPrintSale.Checked = Not venta
+        Try
+            ' Entrada: se elige la entrada de la prueba y se acepta guardar los cambios.
+            Dim abiertas As Integer
+            Dim avisos As Integer = BD.Atendiendo(Sub()
+                                                      principal.EntradaAlmacénToolStripMenuItem.PerformClick()
+                                                      abiertas = Application.OpenForms.Count
+                                                      RecogeSalida()
+                                                  End Sub,
+                                                  Sub(f)
+                                                      If TypeOf f Is frmSelectorUnico Then CType(f, frmSelectorUnico).cmdOpen.PerformClick()
+                                                      If TypeOf f Is frmConfirma Then CType(f, frmConfirma).cmdOK.PerformClick()
+                                                  End Sub)
+            Assert.Equal(0, avisos)
+            Assert.Equal(0, abiertas)
+            s.Reload()
+            Assert.Equal(Not venta, s.PrintSale)
+        Finally
+            modMain.Session.Session = False
+            s.PrintSale = venta
+            s.Save()
+            BD.Valor("DELETE FROM warehouse_transaction WHERE id = " & t)
         End Try
     End Sub
 
