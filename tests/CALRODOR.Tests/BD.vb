@@ -26,7 +26,8 @@ Public Module BD
 
     ''' <summary>
     ''' Mientras dura accion, pasa por atiende cada ventana que se ve y cierra los avisos (MsgBox),
-    ''' que cuenta. Dos temporizadores: Mono no vuelve a lanzar uno mientras su Tick sigue en marcha.
+    ''' que cuenta. Mono no vuelve a lanzar un temporizador mientras su Tick sigue en marcha: atiende
+    ''' corre fuera del Tick (BeginInvoke), y los avisos tienen el suyo, para los diálogos que abra.
     ''' </summary>
     Public Function Atendiendo(accion As Action, Optional atiende As Action(Of Form) = Nothing) As Integer
         Dim avisos As Integer = 0
@@ -38,9 +39,17 @@ Public Module BD
                                                f.Close()
                                            Next
                                        End Sub
+            Dim enCurso As New HashSet(Of Form)
             AddHandler tmr.Tick, Sub()
                                      For Each f As Form In ventanas().Where(Function(v) v.GetType.Name <> "MessageBoxForm")
-                                         atiende?.Invoke(f)
+                                         If atiende Is Nothing OrElse Not enCurso.Add(f) Then Continue For
+                                         f.BeginInvoke(New MethodInvoker(Sub()
+                                                                             Try
+                                                                                 If f.Visible Then atiende(f)
+                                                                             Finally
+                                                                                 enCurso.Remove(f)
+                                                                             End Try
+                                                                         End Sub))
                                      Next
                                  End Sub
             tmr.Start()

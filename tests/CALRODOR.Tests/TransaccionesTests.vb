@@ -122,6 +122,8 @@ Public Class TransaccionesTests
         Assert.Equal(6D, Num("SELECT stock_pending FROM warehouse_trace WHERE id = " & transito))
         Assert.Equal(recibido + 4, Num("SELECT quantity_received FROM warehouse_requesttransfer WHERE id = 3"))
         Assert.Equal(enRecepcion + 4, Num("SELECT stock FROM warehouse_batchlocation WHERE batch_id = 7 AND location_id = 2"))
+        ' El estado de la petición: 1 mientras falte por llegar, 2 cuando ha llegado todo.
+        Assert.Equal(If(recibido + 4 >= 30, 2, 1), CInt(BD.Valor("SELECT transfer_status FROM warehouse_requesttransfer WHERE id = 3")))
     End Sub
 
     <Fact>
@@ -182,4 +184,129 @@ Public Class TransaccionesTests
         Assert.Contains("(3 / 3 , 0 pendientes)", frmSN.lblTrace.Text)
         frmSN.Dispose()
     End Sub
+    ''' <summary>frmMain tras iniciar sesión: sus entradas de almacén activas.</summary>
+    Private Shared Function Menu() As frmMain
+        BD.Conecta()
+        modMain.ModoTrabajo = clsTipos.ModosTrabajo.Almacen
+        modMain.Session.employee_id = 1
+        modMain.Session.Session = True
+        Dim principal As frmMain = BD.Principal()
+        modBD.EstadoSesion()
+        Return principal
+    End Function
+
+    ''' <summary>Cierra la transacción abierta desde el menú y borra las transacciones vacías desde ultima.</summary>
+    Private Shared Sub Termina(principal As frmMain, ultima As Integer)
+        BD.Atendiendo(Sub()
+                          For Each f In principal.MdiChildren
+                              f.Close()
+                          Next
+                      End Sub, Sub(f) If TypeOf f Is frmConfirma Then CType(f, frmConfirma).cmdOK.PerformClick())
+        BD.Valor("DELETE FROM warehouse_transaction WHERE id > " & ultima & " AND id NOT IN (SELECT transaction_id FROM warehouse_trace WHERE transaction_id IS NOT NULL)")
+        modMain.Session.Session = False
+    End Sub
+
+    ''' <summary>En las opciones de SelectorOpciones, pulsa la de índice opcion.</summary>
+    Private Shared Sub Elige(f As frmSelectorOpciones, opcion As Integer)
+        f.TLPOptions.Controls.OfType(Of Button).First(Function(b) CInt(b.Tag) = opcion).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Expedicion_NuevaConDosPedidosNoDejaLaSalidaVacia()
+        Dim principal As frmMain = Menu()
+        Dim vacias = Function() CInt(BD.Valor("SELECT COUNT(*) FROM warehouse_transaction WHERE type_of = 1 AND NOT close AND customer_id IS NULL AND supplier_id IS NULL"))
+        Dim antes As Integer = vacias()
+        Dim ultima As Integer = BD.Valor("SELECT max(id) FROM warehouse_transaction")
+        Dim nuevo As Boolean = False
+        Try
+            ' NUEVO, salida, salida de pedidos y todos los pedidos pendientes (de varios clientes).
+            Dim avisos As Integer = BD.Atendiendo(Sub() principal.SalidaAlmacénToolStripMenuItem.PerformClick(),
+                                                  Sub(f)
+                                                      If TypeOf f Is frmSelectorUnico AndAlso Not nuevo Then
+                                                          nuevo = True
+                                                          CType(f, frmSelectorUnico).cmdNew.PerformClick()
+                                                      ElseIf TypeOf f Is frmSelectorOpciones Then
+                                                          Elige(f, 0)
+                                                      ElseIf TypeOf f Is frmSelectorMultiple Then
+                                                          CType(f, frmSelectorMultiple).cmdAll.PerformClick()
+                                                          CType(f, frmSelectorMultiple).cmdOk.PerformClick()
+                                                      End If
+                                                  End Sub)
+            Assert.Equal(0, avisos)
+            Assert.True(CInt(BD.Valor("SELECT COUNT(*) FROM warehouse_transaction WHERE type_of = 1 AND customer_id IS NOT NULL AND id > " & ultima)) >= 2)
+            Assert.Equal(antes, vacias())
+        Finally
+            Termina(principal, ultima)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Expedicion_LasCerradasSeAbrenSoloParaLeer()
+        Dim principal As frmMain = Menu()
+        Dim ultima As Integer = BD.Valor("SELECT max(id) FROM warehouse_transaction")
+        Try
+            BD.Atendiendo(Sub() principal.SalidaAlmacénToolStripMenuItem.PerformClick(),
+                          Sub(f)
+                              Dim s = TryCast(f, frmSelectorUnico)
+                              If s Is Nothing Then Exit Sub
+                              s.txtSearch.Text = "WHT/O/261209"
+                              s.cmdOpen.PerformClick()
+                              If s.Visible Then s.cmdCancel.PerformClick()
+                          End Sub)
+            Dim frm As frmTransaction = principal.MdiChildren.OfType(Of frmTransaction).Single
+            Assert.True(frm.StatusClose)
+            Assert.Equal("Imprime Albarán", frm.cmdCloseTransaction.Text)
+        Finally
+            Termina(principal, ultima)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Movimiento_TodasLasUbicacionesPrimeroYElSelectorSeExportaAPdf()
+        Dim principal As frmMain = Menu()
+        Dim ultima As Integer = BD.Valor("SELECT max(id) FROM warehouse_transaction")
+        Dim pdf As String = IO.Path.Combine(Application.StartupPath, "pdf.pdf")
+        IO.File.Delete(pdf)
+        Try
+            BD.Atendiendo(Sub() principal.MovimientoAlmacénToolStripMenuItem.PerformClick(),
+                          Sub(f) If TypeOf f Is frmSelectorUnico Then CType(f, frmSelectorUnico).cmdNew.PerformClick())
+            Dim frm As frmTransaction = principal.MdiChildren.OfType(Of frmTransaction).Single
+            Assert.Equal(0, frm.cmbUbicaciones.SelectedIndex)
+            Assert.Equal(modMain.Traduce("todas"), frm.cmbUbicaciones.Text)
+            Dim todas As Integer = frm.dgvSelector.Rows.Count
+            ' Estantería A1 (id 5) lista solo lo suyo.
+            frm.cmbUbicaciones.SelectedValue = 5
+            GetType(frmTransaction).GetMethod("CargaTransaction", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
+            Assert.InRange(frm.dgvSelector.Rows.Count, 1, todas - 1)
+            Assert.All(frm.dgvSelector.Rows.Cast(Of DataGridViewRow), Sub(r) Assert.Equal(5, CInt(r.Cells("location_id").Value)))
+
+            ' Exportar el selector: PDF da el PDF.
+            BD.Atendiendo(Sub() frm.cmdExportaExcel2.PerformClick(),
+                          Sub(f)
+                              If TypeOf f Is frmConfirma Then CType(f, frmConfirma).cmdOK.PerformClick()
+                              If TypeOf f Is frmSelectorOpciones Then Elige(f, 1)
+                          End Sub)
+            Assert.StartsWith("%PDF", IO.File.ReadAllText(pdf))
+        Finally
+            IO.File.Delete(pdf)
+            Termina(principal, ultima)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Peligrosidad_QuedanJustoLasClasesMarcadas()
+        BD.Conecta()
+        modMain.Session.id = 1
+        Dim clases = Function() BD.Valor("SELECT string_agg(typehazard_id::text, ',' ORDER BY typehazard_id) FROM products_product_type_hazard WHERE product_id = 107").ToString
+        Dim antes As String = clases()
+        Try
+            modBD.ModificaPeligrosidad(107, "3,8")
+            Assert.Equal("3,8", clases())
+            modBD.ModificaPeligrosidad(107, "8")
+            Assert.Equal("8", clases())
+        Finally
+            modBD.ModificaPeligrosidad(107, antes)
+        End Try
+    End Sub
+
 End Class
