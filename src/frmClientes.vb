@@ -630,8 +630,9 @@ Public Class frmClientes
                         "second_surname", "tax_identification_number", "telephone", "mobile", "fax", "email", "web_address", "notes", "start_date",
                         "residence_type_code", "human", "equivalence_surcharge", "country_id", "tax_identification_type_id"}
 
-                    ' Text values are quoted with inner quotes doubled. The street type is text too.
-                    ' Other combo ids and the boolean flags go in unquoted. start_date is set to Now() on both insert and update.
+                    ' Text values, the street type among them, are quoted with inner quotes doubled.
+                    ' Other combo ids and the boolean flags go in unquoted. start_date is set to Now()
+                    ' on both insert and update.
                     Dim Valores() As String = {"'" & cmbTipoCalle.SelectedValue & "'", "'" & txtCalle.Text.Replace("'", "''") & "'", "'" & txtNum1.Text.Replace("'", "''") & "'", "'" & txtNum2.Text.Replace("'", "''") & "'",
                         "'" & txtBloque.Text.Replace("'", "''") & "'", "'" & txtEscalera.Text.Replace("'", "''") & "'", "'" & txtPiso.Text.Replace("'", "''") & "'",
                         "'" & txtPuerta.Text.Replace("'", "''") & "'", "'" & txtInfo.Text.Replace("'", "''") & "'", "'" & txtCiudad.Text.Replace("'", "''") & "'", "'" & txtCP.Text.Replace("'", "''") & "'",

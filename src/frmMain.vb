@@ -318,7 +318,8 @@ Public Class frmMain
             End Select
             If tipoentrada = "" Then Exit Sub
 
-            ' The open windows close first: closing the configuration with changes ends the program.
+            ' The open windows close before the form (and its typing timer) is built: closing the
+            ' configuration with changes ends the program.
             CierraMDIS()
             If IsDisposed Then Exit Sub
             Dim frm As New frmTransaction

@@ -3,7 +3,8 @@
 ' tener aquí; estas clases son del programa y solo tienen lo que GridAExcel usa. El CreateObject de
 ' Microsoft.VisualBasic en Mono no usa COM: busca en el ensamblado que llama (y en los .dll/.exe de
 ' su carpeta) una clase con ese ProgId, así que la llamada queda como está.
-' La hoja guarda las celdas que recibe; los formatos se guardan por filas (negrita, alineación,
+' La hoja guarda las celdas que recibe (un texto con forma de número, como hace Excel, como número,
+' que se escribe con el separador decimal del idioma); los formatos se guardan por filas (negrita, alineación,
 ' fondo) y por columnas (formato de número, ancho), que es como GridAExcel los pone, y el PDF los
 ' usa. Al hacerse visible, cada libro se escribe en un CSV (Libro1.csv en la carpeta temporal) que
 ' se abre con xdg-open si lo hay; ExportAsFixedFormat escribe un PDF de las celdas (PdfHoja.vb).
