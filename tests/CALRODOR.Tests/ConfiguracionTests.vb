@@ -33,17 +33,7 @@ Public Class ConfiguracionTests
     ''' Abre la configuración desde el menú de frmMain, ya mostrado (su inicio de sesión se cierra solo).
     ''' </summary>
     Private Function AbreConfiguracion() As frmConfig
-        principal = CALRODOR.My.MyProject.Forms.frmMain
-        Using tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                         If TypeOf f Is frmLogin AndAlso f.Visible Then f.Close()
-                                     Next
-                                 End Sub
-            tmr.Start()
-            principal.Show()
-            Application.DoEvents()
-        End Using
+        principal = BD.Principal()
         ' Con la base de datos en marcha, el menú es solo para administradores (EstadoSesion).
         modMain.Session.Config = True
         modBD.EstadoSesion()
