@@ -201,6 +201,7 @@ Public Class frmClientes
 
                 Case e.KeyCode = Keys.Up
                     If rowActual = 0 Then Exit Sub
+                    dgvClientes.ClearSelection()
                     dgvClientes.Rows(rowActual - 1).Selected = True
                     If rowActual > 0 Then dgvClientes.FirstDisplayedScrollingRowIndex = rowActual - 1
 
@@ -208,6 +209,7 @@ Public Class frmClientes
                     If rowActual + 1 >= rowCount Then
                         Exit Sub
                     End If
+                    dgvClientes.ClearSelection()
                     dgvClientes.Rows(rowActual + 1).Selected = True
                     If rowActual > 0 Then dgvClientes.FirstDisplayedScrollingRowIndex = rowActual + 1
 

@@ -90,10 +90,12 @@ Public Class frmProductos
             If dgvProductos.SelectedRows.Count = 0 Then Exit Sub
             Dim act As Integer = dgvProductos.SelectedRows(0).Index
             If e.KeyCode = Keys.Down And act + 1 < dgvProductos.Rows.Count Then
+                dgvProductos.ClearSelection()
                 dgvProductos.Rows(act + 1).Selected = True
                 dgvProductos.FirstDisplayedScrollingRowIndex = act + 1
                 e.Handled = True
             ElseIf e.KeyCode = Keys.Up And act > 0 Then
+                dgvProductos.ClearSelection()
                 dgvProductos.Rows(act - 1).Selected = True
                 dgvProductos.FirstDisplayedScrollingRowIndex = act - 1
                 e.Handled = True

@@ -185,7 +185,9 @@ Public Class frmSelectorUnico
                     ' box.
                     If dgvSelector.SelectedRows(0).Index + 1 <= (dgvSelector.DisplayedRowCount(True) - 1) Then
 
-                        dgvSelector.Rows(dgvSelector.SelectedRows(0).Index + 1).Selected = True
+                        Dim siguiente As Integer = dgvSelector.SelectedRows(0).Index + 1
+                        dgvSelector.ClearSelection()
+                        dgvSelector.Rows(siguiente).Selected = True
 
                     End If
                     e.Handled = True
@@ -194,7 +196,9 @@ Public Class frmSelectorUnico
                 If e.KeyCode = Keys.Up Then
                     If dgvSelector.SelectedRows(0).Index - 1 >= 0 Then
 
-                        dgvSelector.Rows(dgvSelector.SelectedRows(0).Index - 1).Selected = True
+                        Dim anterior As Integer = dgvSelector.SelectedRows(0).Index - 1
+                        dgvSelector.ClearSelection()
+                        dgvSelector.Rows(anterior).Selected = True
 
                     End If
                     e.Handled = True

@@ -228,6 +228,7 @@ Partial Public Class frmTPV
                     If numero = 0 Then
                         Exit Sub
                     End If
+                    dgvTicket.ClearSelection()
                     dgvTicket.Rows(numero - 1).Selected = True
                     If numero > 0 Then
                         dgvTicket.FirstDisplayedScrollingRowIndex = numero - 1
@@ -236,6 +237,7 @@ Partial Public Class frmTPV
                     If numero + 1 >= TotalLíneas Then
                         Exit Sub
                     End If
+                    dgvTicket.ClearSelection()
                     dgvTicket.Rows(numero + 1).Selected = True
                     If numero > 0 Then
                         dgvTicket.FirstDisplayedScrollingRowIndex = numero + 1

@@ -85,12 +85,14 @@ Partial Public Class frmTransaction
                     ' act is 0 both on the first row and when nothing is selected, so Up does
                     ' nothing in either case.
                     If act = 0 Then Exit Sub
+                    dgvSelector.ClearSelection()
                     dgvSelector.Rows(act - 1).Selected = True
                     If act > 0 Then
                         dgvSelector.FirstDisplayedScrollingRowIndex = act - 1
                     End If
                 Case Keys.Down
                     If act = tot Then Exit Sub
+                    dgvSelector.ClearSelection()
                     dgvSelector.Rows(act + 1).Selected = True
                     ' Moving down from the first row selects the next row without scrolling.
                     If act > 0 Then

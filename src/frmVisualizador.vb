@@ -246,6 +246,7 @@ Public Class frmVisualizador
                     If i = 0 Then
                         Exit Sub
                     Else
+                        dgvVisualizador.ClearSelection()
                         dgvVisualizador.Rows(i - 1).Selected = True
                         If i > 0 Then
                             dgvVisualizador.FirstDisplayedScrollingRowIndex = i - 1
@@ -255,6 +256,7 @@ Public Class frmVisualizador
                     If i = n Then
                         Exit Sub
                     Else
+                        dgvVisualizador.ClearSelection()
                         dgvVisualizador.Rows(i + 1).Selected = True
                         If i > 0 Then
                             dgvVisualizador.FirstDisplayedScrollingRowIndex = i + 1

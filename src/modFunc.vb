@@ -1758,7 +1758,7 @@ Module modFunc
 
                         Dim nuevo_valor As String = ElGrid.Rows(y).Cells(x).FormattedValue
                         If IsNumeric(nuevo_valor) Then
-                            nuevo_valor = nuevo_valor.Replace(",", ".")
+                            nuevo_valor = nuevo_valor.Replace(".", "").Replace(",", ".")
                         End If
                         sheet.Cells(y + 2 + IncFilas, x + 1 - aux_invisible) = nuevo_valor
                     Else

@@ -15,6 +15,7 @@ Public Class ExportacionTests
         dgv.Columns("id").Visible = False
         dgv.Columns.Add("name", "Descripción")
         dgv.Columns.Add("stock", "Stock")
+        dgv.Columns("stock").DefaultCellStyle.Format = "N3" ' como las del programa: 1.234,500
         For Each f As Object() In filas
             dgv.Rows.Add(f)
         Next
@@ -24,8 +25,8 @@ Public Class ExportacionTests
     <Fact>
     Public Sub GridAExcel_LaHojaLlevaTituloYSoloLasColumnasVisiblesConLosNumerosEnElIdioma()
         File.Delete(Csv)
-        modFunc.GridAExcel(Rejilla({"X", "8410000000011", 7, "Leche, entera", 1.5D}, {"X", "8410000000028", 8, "Café", 12D}), "Stock de prueba")
-        Assert.Equal({"Stock de prueba;;", ";;", "Código;Descripción;Stock", "8410000000011;Leche, entera;1,5", "8410000000028;Café;12"},
+        modFunc.GridAExcel(Rejilla({"X", "8410000000011", 7, "Leche, entera", 1.5D}, {"X", "8410000000028", 8, "Café", 1234.5D}), "Stock de prueba")
+        Assert.Equal({"Stock de prueba;;", ";;", "Código;Descripción;Stock", "8410000000011;Leche, entera;1,5", "8410000000028;Café;1234,5"},
                      File.ReadAllLines(Csv))
     End Sub
 

@@ -190,6 +190,7 @@ Public Class TransaccionesTests
         modMain.ModoTrabajo = clsTipos.ModosTrabajo.Almacen
         modMain.Session.employee_id = 1
         modMain.Session.Session = True
+        CALRODOR.My.Settings.NumReg = 20 ' como la instalación (setup.sh): sin él, la búsqueda del selector lo deja vacío
         Dim principal As frmMain = BD.Principal()
         modBD.EstadoSesion()
         Return principal
@@ -247,7 +248,7 @@ Public Class TransaccionesTests
         Try
             BD.Atendiendo(Sub() principal.SalidaAlmacénToolStripMenuItem.PerformClick(),
                           Sub(f)
-                              Dim s = TryCast(f, frmSelectorUnico)
+                              Dim s As frmSelectorUnico = Cargado(f)
                               If s Is Nothing Then Exit Sub
                               s.txtSearch.Text = "WHT/O/261209"
                               s.cmdOpen.PerformClick()
@@ -256,6 +257,49 @@ Public Class TransaccionesTests
             Dim frm As frmTransaction = principal.MdiChildren.OfType(Of frmTransaction).Single
             Assert.True(frm.StatusClose)
             Assert.Equal("Imprime Albarán", frm.cmdCloseTransaction.Text)
+        Finally
+            Termina(principal, ultima)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' El selector, una vez cargado: su búsqueda (tmrTyping) ha corrido y no sigue en curso debajo de
+    ''' esta llamada (Loading y Unloading llaman a Application.DoEvents, y atiende puede correr dentro).
+    ''' </summary>
+    Private Shared Function Cargado(f As Form) As frmSelectorUnico
+        Dim s = TryCast(f, frmSelectorUnico)
+        If s Is Nothing OrElse s.tmrTyping.Enabled Then Return Nothing
+        If New Diagnostics.StackTrace().GetFrames().Any(Function(m) m.GetMethod()?.DeclaringType Is GetType(frmSelectorUnico)) Then Return Nothing
+        Return s
+    End Function
+
+    <Fact>
+    Public Sub Expedicion_LaFlechaDejaSeleccionadaSoloSuFilaYEnterLaAbre()
+        Dim principal As frmMain = Menu()
+        Dim ultima As Integer = BD.Valor("SELECT max(id) FROM warehouse_transaction")
+        Dim tecla = Sub(s As frmSelectorUnico, k As Keys) GetType(frmSelectorUnico).GetMethod("txtSearch_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s, {s.txtSearch, New KeyEventArgs(k)})
+        Dim segunda As String = "", seleccionadas As Integer = 0
+        ' Buscando WHT/O/261209 salen esta, abierta, y la cerrada de la demostración.
+        BD.Valor("INSERT INTO warehouse_transaction (reference, type_of, date, close, company_id, location_id, who_id) VALUES ('WHT/O/261209-PRUEBA', 1, now(), false, 1, 1, 1)")
+        Try
+            BD.Atendiendo(Sub() principal.SalidaAlmacénToolStripMenuItem.PerformClick(),
+                          Sub(f)
+                              Dim s As frmSelectorUnico = Cargado(f)
+                              If s Is Nothing Then Exit Sub
+                              If s.txtSearch.Text = "" Then
+                                  s.txtSearch.Text = "WHT/O/261209"
+                                  Exit Sub
+                              End If
+                              If s.dgvSelector.Rows.Count > 1 Then
+                                  segunda = s.dgvSelector.Rows(1).Cells("id").Value.ToString
+                                  tecla(s, Keys.Down)
+                                  seleccionadas = s.dgvSelector.SelectedRows.Count
+                                  tecla(s, Keys.Enter)
+                              End If
+                              If s.Visible Then s.cmdCancel.PerformClick()
+                          End Sub)
+            Assert.Equal(1, seleccionadas)
+            Assert.Equal(segunda, principal.MdiChildren.OfType(Of frmTransaction).Single.transaction)
         Finally
             Termina(principal, ultima)
         End Try
