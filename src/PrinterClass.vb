@@ -54,9 +54,9 @@ Public Class PrinterClass
         If Not Directory.Exists(iDataPath) Then
             Directory.CreateDirectory(iDataPath)
         End If
-        Dim fs = New FileStream(Path.Combine(iDataPath, NamePrinterFile + ".dat"), FileMode.Create)
-        bf.Serialize(fs, ps)
-        fs.Close()
+        Using fs = New FileStream(Path.Combine(iDataPath, NamePrinterFile + ".dat"), FileMode.Create)
+            bf.Serialize(fs, ps)
+        End Using
     End Sub
 
     ' deserialize printer settings
@@ -67,10 +67,10 @@ Public Class PrinterClass
         Dim bf As New BinaryFormatter
         bf.Binder = New PrinterSettingsBinder
         bf.SurrogateSelector = Surrogates()
-        Dim fs As New FileStream(Path.Combine(iDataPath, NamePrinterFile + ".dat"), FileMode.Open)
-
-        Dim ps As PrinterSettings = bf.Deserialize(fs)
-        fs.Close()
+        Dim ps As PrinterSettings
+        Using fs As New FileStream(Path.Combine(iDataPath, NamePrinterFile + ".dat"), FileMode.Open)
+            ps = bf.Deserialize(fs)
+        End Using
 
         If ps.IsValid Then
             Return ps
@@ -100,7 +100,7 @@ Public Class PrinterClass
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
