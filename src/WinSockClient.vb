@@ -62,6 +62,7 @@ Public Class WinSockClient
                 Stm = tcpClnt.GetStream
                 _connected = True
             Catch ex As Exception
+                If tcpClnt IsNot Nothing Then tcpClnt.Close()
                 _connected = False
             End Try
 
@@ -72,7 +73,7 @@ Public Class WinSockClient
 
     Public Sub Cerrar()
         Try
-            tcpClnt.Close()
+            If tcpClnt IsNot Nothing Then tcpClnt.Close()
             _connected = False
         Catch ex As Exception
             tcpClnt.Close()
@@ -90,6 +91,7 @@ Public Class WinSockClient
                 Stm.Write(arrDatosAEnviar, 0, arrDatosAEnviar.Length)
             End If
         Catch ex As Exception
+            _connected = False
         End Try
 
     End Sub
