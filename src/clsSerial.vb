@@ -69,15 +69,13 @@ Public Class clsSerial
 
             strDatos = PISTOLA.ReadExisting.Trim
 
-            ' Bytes that arrive between ReadExisting and this call are lost.
-            PISTOLA.DiscardInBuffer()
-
             'Disparar evento. Se envía a la función CleanInput.
             RaiseEvent DatosRecibidos(CleanInput(strDatos))
 
         Catch ex As Exception
             ' Any read failure closes the port and tells listeners the connection ended.
             PISTOLA.Close()
+            is_open = False
             RaiseEvent ConexionTerminada()
         End Try
 
@@ -85,6 +83,7 @@ Public Class clsSerial
     Private Sub PISTOLA_ErrorReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialErrorReceivedEventArgs) Handles PISTOLA.ErrorReceived
 
         PISTOLA.Close()
+        is_open = False
         RaiseEvent ConexionTerminada()
 
     End Sub
