@@ -172,6 +172,7 @@ CREATE TABLE customers_customernewtmp (
     block text, stairs text, floor text, door text, additional_info text,
     city_name text, zip_name text, state_name text, country_id integer,
     notes text,
+    dealer boolean NOT NULL DEFAULT false,
     equivalence_surcharge boolean NOT NULL DEFAULT false,
     start_date timestamp
 );

@@ -12,9 +12,9 @@ Public Class frmClientes
     Dim rowSelected As Integer = 0
 
     Private Sub frmClientes_Activated(sender As Object, e As EventArgs) Handles Me.Activated
-        ' Clearing the search on every activation fires txtBusqueda_TextChanged, which empties the
-        ' form and the list.
-        txtBusqueda.Text = ""
+        ' Clearing the search on activation outside edit mode fires txtBusqueda_TextChanged, which
+        ' empties the form and the list.
+        If Not Edicion Then txtBusqueda.Text = ""
         FormatoColumnas(dgvClientes)
     End Sub
 
@@ -625,12 +625,12 @@ Public Class frmClientes
         Try
             If Save Then
                 If ValidacionCliente() = True Then
-                    ' Campos and Valores are matched by position, and each has 30 entries. Any
+                    ' Campos and Valores are matched by position, and each has 31 entries. Any
                     ' field added or moved must change both arrays at the same index.
                     Dim Campos() As String = {"street_type", "street_name", "street_number_start", "street_number_end", "block", "stairs", "floor", "door",
                         "additional_info", "city_name", "zip_name", "state_name", "corporate_name", "trade_name", "name", "first_surname",
                         "second_surname", "tax_identification_number", "telephone", "mobile", "fax", "email", "web_address", "notes", "start_date",
-                        "residence_type_code", "human", "equivalence_surcharge", "country_id", "tax_identification_type_id"}
+                        "residence_type_code", "human", "equivalence_surcharge", "country_id", "tax_identification_type_id", "dealer"}
 
                     ' Text values, the street type among them, are quoted with inner quotes doubled.
                     ' Other combo ids and the boolean flags go in unquoted. start_date is set to Now()
@@ -643,7 +643,7 @@ Public Class frmClientes
                         "'" & txtIF.Text.Replace("'", "''") & "'", "'" & txtTelefono.Text.Replace("'", "''") & "'", "'" & txtMovil.Text.Replace("'", "''") & "'", "'" & txtFax.Text.Replace("'", "''") & "'",
                         "'" & txtEMail.Text.Replace("'", "''") & "'", "'" & txtWeb.Text.Replace("'", "''") & "'", "'" & txtNotas.Text.Replace("'", "''") & "'", "Now()", "'" + cmbTipoResidencia.SelectedValue + "'",
                         IIf(cmbPersona.SelectedValue = "1", "true", "false"), IIf(chkRecargo.Checked = True, "true", "false"),
-                        cmbPais.SelectedValue, cmbTipoIF.SelectedValue}
+                        cmbPais.SelectedValue, cmbTipoIF.SelectedValue, IIf(chkDistribuidor.Checked = True, "true", "false")}
 
                     If Nuevo = True Then
                         ' A new customer is saved locally first. Its key is then sent to the
@@ -702,7 +702,7 @@ Public Class frmClientes
 
             End If
         Catch ex As Exception
-
+            Msj(ex.Message, False, 6)
         End Try
     End Sub
 
