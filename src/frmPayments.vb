@@ -97,10 +97,9 @@ Public Class frmPayments
                             InsertaPago(TicketActivo, Session.id, clsTipos.TipoPago.Efectivo, Cantidad - Pagado, CDbl(FormatNumber(txtEditor.Text, 2, , , TriState.False)))
                             OpenDrawer("")
                         Case clsTipos.TipoPago.Tarjeta
-                            ' Card compares the typed figure with the ticket total, not the
-                            ' outstanding balance. The amount passed is still the outstanding
-                            ' balance.
-                            If CDbl(txtEditor.Text) > Cantidad Then Exit Sub
+                            ' Card compares the typed figure with the outstanding balance.
+                            ' InsertaPago stores the typed figure as the card amount.
+                            If CDbl(txtEditor.Text) > (Cantidad - Pagado) Then Exit Sub
                             InsertaPago(TicketActivo, Session.id, clsTipos.TipoPago.Tarjeta, Cantidad - Pagado, CDbl(FormatNumber(txtEditor.Text, 2, , , TriState.False)))
                         Case clsTipos.TipoPago.Credito
                             ' Credit must equal the ticket total exactly. cmdCredito is enabled
@@ -451,17 +450,20 @@ Public Class frmPayments
                         ' Checks cash, then card, then credit. A row with none of them keeps the
                         ' coins icon and its current colour.
                         Case dgvPayments.Rows(e.RowIndex).Cells("cash").Value <> 0
+                            imagen.Dispose()
                             imagen = My.Resources.coins_16
                             dgvPayments.Rows(e.RowIndex).DefaultCellStyle.BackColor = colorEfectivo
                         Case dgvPayments.Rows(e.RowIndex).Cells("card").Value <> 0
+                            imagen.Dispose()
                             imagen = My.Resources.card_16
                             dgvPayments.Rows(e.RowIndex).DefaultCellStyle.BackColor = colorTarjeta
                         Case dgvPayments.Rows(e.RowIndex).Cells("credit").Value <> 0
+                            imagen.Dispose()
                             imagen = My.Resources.timeline_16
                             dgvPayments.Rows(e.RowIndex).DefaultCellStyle.BackColor = colorCredito
                     End Select
-                    Dim icono As Icon = Icon.FromHandle(imagen.GetHicon)
-                    e.Graphics.DrawIcon(icono, e.CellBounds.Left + 8, e.CellBounds.Top + 7)
+                    e.Graphics.DrawImage(imagen, e.CellBounds.Left + 8, e.CellBounds.Top + 7, imagen.Width, imagen.Height)
+                    imagen.Dispose()
                     e.Handled = True
                 End If
             End If
