@@ -23,6 +23,7 @@ Public Class frmReport
             ReportViewer1.Show()
             Me.ReportViewer1.RefreshReport()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
