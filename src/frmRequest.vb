@@ -123,6 +123,7 @@ Public Class frmRequest
             dgvRequest.DataSource = ds.Tables(0)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         End Try
     End Sub
@@ -165,6 +166,7 @@ Public Class frmRequest
             dgvRequest.Refresh()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         Finally
             Call DesbloqueaPantalla(Me)
@@ -202,6 +204,7 @@ Public Class frmRequest
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         End Try
     End Sub
