@@ -481,7 +481,7 @@ Public Class frmRequestTransfer
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -587,7 +587,7 @@ Public Class frmRequestTransfer
                 UsrStockUnits1.Stock.Maximum = UsrStockUnits1.Stock.Value
                 UsrStockUnits1.Units.Maximum = UsrStockUnits1.Units.Value
 
-                cmdAdd.Enabled = True
+                cmdAdd.Enabled = (UsrStockUnits1.Stock.Value <> 0)
 
             End If
 
