@@ -53,6 +53,10 @@ Public Class frmSN
     Private Sub PISTOLA_DatosRecibidos(ByVal datos As String)
 
         Try
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New Action(Of String)(AddressOf PISTOLA_DatosRecibidos), datos)
+                Exit Sub
+            End If
 
             txtSerial.Text = datos
             txtSerial.Select(0, txtSerial.Text.Length)
@@ -183,8 +187,12 @@ Public Class frmSN
 
             txtSerial.Text = ""
             txtSerial.Focus()
-            ' This resets the quantity to 1 for measure 1 and to 0 otherwise.
-            NumericUpDown1.Value = NumericUpDown1.Minimum
+            ' This resets the quantity to 1 for measure 1, and otherwise to the conversion factor or 0.
+            If measure_id <> 1 And units_conversion <> 0 Then
+                NumericUpDown1.Value = units_conversion
+            Else
+                NumericUpDown1.Value = NumericUpDown1.Minimum
+            End If
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -228,6 +236,7 @@ Public Class frmSN
             dgvSN.Refresh()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         End Try
     End Sub
@@ -294,6 +303,7 @@ Public Class frmSN
             CargaSerials()
             txtSerial.Focus()
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         End Try
 
