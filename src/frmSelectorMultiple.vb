@@ -101,12 +101,20 @@ Public Class frmSelectorMultiple
             FormatoColumnasLista(List)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
 
     Private Sub List_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles List.ItemCheck
         Try
+
+            ' The count gets the same correction: with 3 of 10 ticked, ticking one more shows "4 /
+            ' 10", not "3 / 10".
+            lblNum.Text = List.CheckedItems.Count + IIf(e.CurrentValue = CheckState.Unchecked, 1, -1) & " / " & List.Items.Count
+
+            ' OK stays enabled only while at least one item will be ticked once this change lands.
+            cmdOk.Enabled = ((List.CheckedItems.Count + IIf(e.CurrentValue = CheckState.Unchecked, 1, -1)) > 0)
 
             ' Sumamos todos los targets selected de cantidad, lo hacemos con List.Items para que esté actualizado en todo momento
             Dim cantidad As Double = 0
@@ -122,13 +130,7 @@ Public Class frmSelectorMultiple
                 cantidad -= Double.Parse(List.Items(e.Index).SubItems(quantityfield).Text)
             End If
 
-            ' The count gets the same correction: with 3 of 10 ticked, ticking one more shows "4 /
-            ' 10", not "3 / 10".
-            lblNum.Text = List.CheckedItems.Count + IIf(e.CurrentValue = CheckState.Unchecked, 1, -1) & " / " & List.Items.Count
             lblCantidad.Text = cantidad
-
-            ' OK stays enabled only while at least one item will be ticked once this change lands.
-            cmdOk.Enabled = ((List.CheckedItems.Count + IIf(e.CurrentValue = CheckState.Unchecked, 1, -1)) > 0)
 
         Catch ex As Exception
 
