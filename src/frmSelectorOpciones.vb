@@ -84,7 +84,7 @@ Public Class frmSelectorOpciones
                 TLPOptions.Controls.Add(tmpButton, 0, i)
             Next
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
