@@ -55,6 +55,10 @@ Public Class frmSelectorUnico
     End Sub
 
     Private Sub PISTOLA_DatosRecibidos(ByVal datos As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf PISTOLA_DatosRecibidos), datos)
+            Exit Sub
+        End If
         Try
             'Reset de box
             BusquedaPistola = True
@@ -164,7 +168,7 @@ Public Class frmSelectorUnico
             txtSearch.Focus()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -251,7 +255,8 @@ Public Class frmSelectorUnico
 
             dgvSelector.Refresh()
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub UsrPaging1__Change() Handles UsrPaging1._Change
@@ -426,7 +431,7 @@ Public Class frmSelectorUnico
                             MsgBox(Traduce("registro_eliminado"))
                             ' After a delete, both the total and the list are reloaded.
                             Call DameTotalReg()
-                            Call CargaOpciones()
+                            Call MuestraPagina()
                         End If
                     End If
 
@@ -544,8 +549,8 @@ Public Class frmSelectorUnico
                         If e.Value Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             Dim ico As Bitmap = My.Resources.star
-                            Dim i As Icon = Icon.FromHandle(ico.GetHicon)
-                            e.Graphics.DrawIcon(i, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(ico, e.CellBounds.Left + 4, e.CellBounds.Top + 4, ico.Width, ico.Height)
+                            ico.Dispose()
                             e.Handled = True
                         End If
                 End Select
