@@ -107,6 +107,9 @@ Partial Public Class frmTPV
             e.Graphics.DrawString("2ª línea", ListFont, Brushes.Black, CSng(xPos), CSng(yPos))
         Next
 
+        HeadingFont.Dispose()
+        ListFont.Dispose()
+
         ' Everything is drawn on a single page.
         e.HasMorePages = False
     End Sub
