@@ -106,6 +106,7 @@ Partial Public Class frmTPV
             CompruebaBotonesImg()
             TLPEdicion.ResumeLayout()
         Catch ex As Exception
+            TLPEdicion.ResumeLayout()
             ' Load errors are shown to the user. The other handlers here discard theirs.
             MsgBox(ex.Message)
         End Try
