@@ -5,7 +5,7 @@ Partial Public Class frmTransaction
 
     ''' <summary>
     ''' Loads the chosen batch and location, shows its expiry and sets the quantity limits for
-    ''' UsrStockUnits2. Errors are swallowed, leaving the controls as far as they got.
+    ''' UsrStockUnits2. Errors are passed on to the caller.
     ''' </summary>
     Private Sub SeleccionLote(ByVal batchlocation_id As Integer)
         Try
@@ -31,7 +31,7 @@ Partial Public Class frmTransaction
                     cmdLotes.Text = modBD.DameDato("warehouse_batch", "batch", "id", batch_id, "", "") + ControlChars.NewLine + modBD.NameWareHouseRapido(CInt(modBD.DameDato("warehouse_batchlocation", "location_id", "id", batchlocation_id, "", "")))
             End Select
 
-            If dtLote Is Nothing Or dtLote.Tables.Count = 0 Then Exit Sub
+            If dtLote Is Nothing OrElse dtLote.Tables.Count = 0 Then Exit Sub
             If dtLote.Tables(0).Rows.Count = 0 Then Exit Sub
 
             Dim f_caducidad As String = modBD.DameDato("warehouse_batch", "expiration_date", "id", batch_id, "", "")
@@ -50,10 +50,11 @@ Partial Public Class frmTransaction
             End If
 
             ' A child line (with a father_id) takes the whole pending quantity, whatever the batch
-            ' holds. Units.Maximum is not touched on this path.
+            ' holds. Units.Maximum is set to the pending quantity on this path.
             If dgvSelector.SelectedRows(0).Cells("father_id").Value.ToString <> "" Then
                 UsrStockUnits2.Stock.Maximum = CDec(dgvSelector.SelectedRows(0).Cells("quantity_pending").Value.ToString)
                 UsrStockUnits2.Stock.Value = CDec(dgvSelector.SelectedRows(0).Cells("quantity_pending").Value.ToString)
+                UsrStockUnits2.Units.Maximum = CDec(dgvSelector.SelectedRows(0).Cells("quantity_pending").Value.ToString)
                 UsrStockUnits2.Units.Value = CDec(dgvSelector.SelectedRows(0).Cells("quantity_pending").Value.ToString)
                 Exit Sub
             End If
@@ -89,6 +90,7 @@ Partial Public Class frmTransaction
             End If
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -176,7 +178,7 @@ Partial Public Class frmTransaction
                             End If
                         Case "2", "3", "6"
                             Dim dt As DataSet = modBD.DameDataSet("warehouse_batchlocation", "batch_id, location_id", "id", batchlocation_id, "", "")
-                            If Not dt Is Nothing And dt.Tables.Count > 0 Then
+                            If Not dt Is Nothing AndAlso dt.Tables.Count > 0 Then
                                 dt2 = modBD.DameDataSet("warehouse_batchserialnumber", "id, sn", "1", "1", " AND batch_id = " & dt.Tables(0).Rows(0).Item("batch_id").ToString & " AND location_id = " & dt.Tables(0).Rows(0).Item("location_id").ToString, "")
                                 serials.Clear()
                                 If Not dt2 Is Nothing Then
@@ -237,7 +239,7 @@ Partial Public Class frmTransaction
                     Case 0
                         Dim value As Double = 0
                         For Each serial As KeyValuePair(Of Integer, String) In serials
-                            value += CDbl(modBD.DameDato("warehouse_batchserialnumber", "stock", "id", serial.Key, "", ""))
+                            value += CDbl(modBD.DameDato(CStr(IIf(tipoentrada = "1" Or tipoentrada = "5", "warehouse_traceserialnumber", "warehouse_batchserialnumber")), "stock", "id", serial.Key, "", ""))
                         Next
                         ' Maxima go before values so the new values are never rejected.
                         controlud.Stock.Maximum = value
@@ -260,6 +262,7 @@ Partial Public Class frmTransaction
             ' selection.
             frmSelectorMultipleReturn = serials
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Private Sub cmdSerials_Click(sender As System.Object, e As System.EventArgs) Handles cmdSerials.Click
@@ -329,13 +332,14 @@ Partial Public Class frmTransaction
                 End If
 
                 ' The transaction is reloaded first, then batches newest first, then products. Any
-                ' exception after the receipt skips these reloads silently.
+                ' exception after the receipt skips these reloads and is shown to the user.
                 whereproduct = ""
                 CargaTransaction()
                 CargaBatch("date DESC")
                 CargaProductos()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class
