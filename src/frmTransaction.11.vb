@@ -68,7 +68,7 @@ Partial Public Class frmTransaction
 
                             ' The batch and location come from the first row of the lookup, so the
                             ' lookup must return a row for batchlocation_id.
-                            If dsBatch IsNot Nothing And dsBatch.Tables.Count > 0 Then
+                            If dsBatch IsNot Nothing AndAlso dsBatch.Tables.Count > 0 Then
                                 ExpedicionMercancia(tipoentrada, id, FormatNumber(UsrStockUnits2.Stock.Value, UsrStockUnits2.Stock.DecimalPlaces), categoria, dsBatch.Tables(0).Rows(0).Item("batch_id").ToString, FormatNumber(UsrStockUnits2.Units.Value, UsrStockUnits2.Units.DecimalPlaces), dsBatch.Tables(0).Rows(0).Item("location_id").ToString, cmbDestino2.SelectedValue, unidadesmedida, transaction, dgvSelector.SelectedRows(0).Cells("father_id").Value.ToString, dgvSelector.SelectedRows(0).Cells("multiplier").Value)
                             End If
 
@@ -85,8 +85,8 @@ Partial Public Class frmTransaction
             End If
 
         Catch ex As Exception
-            ' Only this button shows errors to the user. The handlers for cmdAdd3, cmdAdd4 and
-            ' Regulariza discard exceptions silently.
+            ' This button shows errors to the user. The handler for cmdAdd4 discards its own
+            ' exceptions silently.
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -108,8 +108,10 @@ Partial Public Class frmTransaction
                             measure_id = dgvSelector.SelectedRows(0).Cells("measure_id").Value.ToString()
                             Dim dsBatch As DataSet = DameDataSet("warehouse_batchlocation", "batch_id, location_id", "id", trace_id)
 
-                            If dsBatch IsNot Nothing And dsBatch.Tables.Count > 0 Then
+                            If dsBatch IsNot Nothing AndAlso dsBatch.Tables.Count > 0 AndAlso dsBatch.Tables(0).Rows.Count > 0 Then
                                 MovimientoMercancia(tipoentrada, trace_id, FormatNumber(UsrStockUnits3.Stock.Value, UsrStockUnits3.Stock.DecimalPlaces), product_id, dsBatch.Tables(0).Rows(0).Item("batch_id").ToString, FormatNumber(UsrStockUnits3.Units.Value, UsrStockUnits3.Units.DecimalPlaces), dsBatch.Tables(0).Rows(0).Item("location_id").ToString, cmbDestino3.SelectedValue, measure_id, transaction)
+                            Else
+                                Throw New InvalidOperationException("No batch location found for id " & trace_id)
                             End If
 
                         End If
@@ -136,6 +138,7 @@ Partial Public Class frmTransaction
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -207,7 +210,7 @@ Partial Public Class frmTransaction
                         trace_id = dgvSelector.SelectedRows(0).Cells("id").Value.ToString
                         measure_id = dgvSelector.SelectedRows(0).Cells("measure_id").Value.ToString()
                         dsBatch = DameDataSet("warehouse_batchlocation", "batch_id, location_id", "id", trace_id)
-                        If dsBatch IsNot Nothing And dsBatch.Tables.Count > 0 Then
+                        If dsBatch IsNot Nothing AndAlso dsBatch.Tables.Count > 0 Then
                             ' When the selector collection has items, the full amounts entered in
                             ' UsrStockUnits4 are moved to DameMiInventoryLoss, not the difference.
                             MovimientoMercancia(tipoentrada, trace_id, FormatNumber(UsrStockUnits4.Stock.Value, UsrStockUnits4.Stock.DecimalPlaces), product_id, dsBatch.Tables(0).Rows(0).Item("batch_id").ToString, FormatNumber(UsrStockUnits4.Units.Value, UsrStockUnits4.Units.DecimalPlaces), dsBatch.Tables(0).Rows(0).Item("location_id").ToString, DameMiInventoryLoss, measure_id, transaction)
@@ -229,7 +232,7 @@ Partial Public Class frmTransaction
                     measure_id = dgvSelector.SelectedRows(0).Cells("measure_id").Value.ToString()
                     dsBatch = DameDataSet("warehouse_batchlocation", "batch_id, location_id", "id", trace_id)
 
-                    If dsBatch IsNot Nothing And dsBatch.Tables.Count > 0 Then
+                    If dsBatch IsNot Nothing AndAlso dsBatch.Tables.Count > 0 Then
                         ' A zero or negative difference is moved to DameMiInventoryLoss as a
                         ' positive amount. For example, -2.5 becomes 2.5. A zero difference still
                         ' reaches the call with 0.
@@ -238,6 +241,7 @@ Partial Public Class frmTransaction
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -287,6 +291,7 @@ Partial Public Class frmTransaction
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
