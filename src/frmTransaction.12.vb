@@ -108,8 +108,8 @@ Partial Public Class frmTransaction
                             ' Num_father_id counts more than once in table. IIf evaluates both
                             ' resources on every paint.
                             Dim picture As Bitmap = IIf(Num_father_id(dgvSelector.Rows(e.RowIndex).Cells("father_id").Value.ToString, table) > 1, My.Resources.box2, My.Resources.box)
-                            Dim icon As Icon = Icon.FromHandle(picture.GetHicon())
-                            e.Graphics.DrawIcon(icon, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(picture, e.CellBounds.Left + 4, e.CellBounds.Top + 4, picture.Width, picture.Height)
+                            picture.Dispose()
                             e.Handled = True
                         End If
                     Case "marginshow"
@@ -117,8 +117,8 @@ Partial Public Class frmTransaction
                         ' A margin of exactly 0 counts as non-negative, so it shows the check
                         ' icon.
                         Dim picture As Bitmap = IIf(dgvSelector.Rows(e.RowIndex).Cells("margin").Value >= 0, My.Resources.check, My.Resources.delete)
-                        Dim icon As Icon = Icon.FromHandle(picture.GetHicon())
-                        e.Graphics.DrawIcon(icon, e.CellBounds.Left + 10, e.CellBounds.Top + 4)
+                        e.Graphics.DrawImage(picture, e.CellBounds.Left + 10, e.CellBounds.Top + 4, picture.Width, picture.Height)
+                        picture.Dispose()
                         e.Handled = True
                     ' Listed only so this column gets the default painting.
                     Case "father_id"
@@ -126,8 +126,8 @@ Partial Public Class frmTransaction
                         If e.Value Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             Dim picture As Bitmap = My.Resources.star
-                            Dim icon As Icon = Icon.FromHandle(picture.GetHicon())
-                            e.Graphics.DrawIcon(icon, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(picture, e.CellBounds.Left + 4, e.CellBounds.Top + 4, picture.Width, picture.Height)
+                            picture.Dispose()
                             e.Handled = True
                         End If
                     Case "countrybtn"
@@ -137,15 +137,15 @@ Partial Public Class frmTransaction
                         If File.Exists(path) Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             Dim picture As Bitmap = New Bitmap(path)
-                            Dim icon As Icon = Icon.FromHandle(picture.GetHicon())
-                            e.Graphics.DrawIcon(icon, e.CellBounds.Left + 8, e.CellBounds.Top + 6)
+                            e.Graphics.DrawImage(picture, e.CellBounds.Left + 8, e.CellBounds.Top + 6, picture.Width, picture.Height)
+                            picture.Dispose()
                             e.Handled = True
                         End If
                     Case "hazardbtn"
                         e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                         Dim picture As Bitmap = IIf(dgvSelector.Rows(e.RowIndex).Cells("hazard").Value, My.Resources.advertencia, My.Resources.advertencia_off)
-                        Dim icon As Icon = Icon.FromHandle(picture.GetHicon())
-                        e.Graphics.DrawIcon(icon, e.CellBounds.Left + 6, e.CellBounds.Top + 4)
+                        e.Graphics.DrawImage(picture, e.CellBounds.Left + 6, e.CellBounds.Top + 4, picture.Width, picture.Height)
+                        picture.Dispose()
                         e.Handled = True
                 End Select
             End If
@@ -173,16 +173,16 @@ Partial Public Class frmTransaction
                     If dgvBatch.Rows(e.RowIndex).Cells("father_id").Value.ToString <> "" Then
                         e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                         Dim picture As Bitmap = IIf(Num_father_id(dgvBatch.Rows(e.RowIndex).Cells("father_id").Value.ToString, table) > 1, My.Resources.box2, My.Resources.box)
-                        Dim icon As Icon = Icon.FromHandle(picture.GetHicon())
-                        e.Graphics.DrawIcon(icon, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                        e.Graphics.DrawImage(picture, e.CellBounds.Left + 4, e.CellBounds.Top + 4, picture.Width, picture.Height)
+                        picture.Dispose()
                         e.Handled = True
                     End If
                 Case "trading_offer"
                     If e.Value Then
                         e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                         Dim picture As Bitmap = My.Resources.star
-                        Dim icon As Icon = Icon.FromHandle(picture.GetHicon())
-                        e.Graphics.DrawIcon(icon, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                        e.Graphics.DrawImage(picture, e.CellBounds.Left + 4, e.CellBounds.Top + 4, picture.Width, picture.Height)
+                        picture.Dispose()
                         e.Handled = True
                     End If
             End Select
@@ -277,6 +277,8 @@ Partial Public Class frmTransaction
 
             End If
         Catch ex As Exception
+            art_selec = ""
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -526,7 +528,9 @@ Partial Public Class frmTransaction
             Cursor.Current = System.Windows.Forms.Cursors.Default
 
         Catch ex As Exception
-
+            Me.Enabled = True
+            Cursor.Current = System.Windows.Forms.Cursors.Default
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -556,7 +560,9 @@ Partial Public Class frmTransaction
             Cursor.Current = System.Windows.Forms.Cursors.Default
 
         Catch ex As Exception
-
+            Me.Enabled = True
+            Cursor.Current = System.Windows.Forms.Cursors.Default
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class
