@@ -128,6 +128,7 @@ Partial Public Class frmTransaction
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             Unloading()
             cmdRefresh.PerformClick()
@@ -168,6 +169,8 @@ Partial Public Class frmTransaction
                 Cursor.Current = Cursors.Default
             End If
         Catch ex As Exception
+            Cursor.Current = Cursors.Default
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -239,7 +242,9 @@ Partial Public Class frmTransaction
                     GridAExcel(dgvBatch, nameclipro & "  -  " & FormatDateTime(Now(), DateFormat.LongDate), opcion = "1")
                 End If
             End If
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
             For Each c As DataGridViewColumn In dgvBatch.Columns
                 Select Case c.Name
                     Case "del", "date", "source", "destination", "pack", "productbtn", "manufacturer", "code", "stock", "units", "measure", "num_sn", "expiration_date", "batch"
@@ -251,7 +256,6 @@ Partial Public Class frmTransaction
             Next
             Me.Enabled = True
             Cursor.Current = Cursors.Default
-        Catch ex As Exception
         End Try
     End Sub
 
