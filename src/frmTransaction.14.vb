@@ -116,6 +116,8 @@ Partial Public Class frmTransaction
 
                 If Not IsNothing(DtPedidos) AndAlso DtPedidos.Rows.Count > 0 Then
 
+                    Dim stockUsado As New System.Collections.Generic.Dictionary(Of String, Double)
+
                     For Each rowPedido As DataRow In DtPedidos.Rows
 
 
@@ -159,14 +161,19 @@ Partial Public Class frmTransaction
                                 'Se comprueba el stock
                                 If exist <= 0 Then Exit For
 
+                                Dim idBl As String = RowBl.Item("id").ToString
+                                Dim disponible As Double = RowBl.Item("stock")
+                                If stockUsado.ContainsKey(idBl) Then disponible -= stockUsado(idBl)
+                                If disponible <= 0 Then Continue For
+
                                 Dim quantity_stock As Integer = 0
-                                ' Takes the smaller of the location stock and what is still
-                                ' pending. For example, with 10 pending and locations holding 6
-                                ' and 8, the rows get 6 and 4.
-                                If RowBl.Item("stock") > exist Then
+                                ' Takes the smaller of the location stock still unassigned and
+                                ' what is still pending. For example, with 10 pending and
+                                ' locations holding 6 and 8, the rows get 6 and 4.
+                                If disponible > exist Then
                                     quantity_stock = exist
                                 Else
-                                    quantity_stock = RowBl.Item("stock")
+                                    quantity_stock = disponible
                                 End If
 
                                 Dim idtransaction As String
@@ -183,6 +190,7 @@ Partial Public Class frmTransaction
 
 
                                 exist = exist - quantity_stock
+                                stockUsado(idBl) = RowBl.Item("stock") - disponible + quantity_stock
 
                             Next
 
@@ -328,8 +336,8 @@ Partial Public Class frmTransaction
                 ' Dismissing the selector leaves without scanning.
                 If opcion = "" Then
                     Exit Sub
-                ElseIf opcion = "1" Then
-                    expedirTodosLosProductos = False
+                ElseIf opcion = "0" Then
+                    expedirTodosLosProductos = True
                 End If
             End If
 
