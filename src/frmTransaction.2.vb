@@ -24,6 +24,10 @@ Partial Public Class frmTransaction
     End Sub
     Private Sub PISTOLA_DatosRecibidos(ByVal datos As String)
         Try
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New Action(Of String)(AddressOf PISTOLA_DatosRecibidos), datos)
+                Return
+            End If
 
             ' A scan is ignored while any of these four forms is open, so it does not also
             ' refilter this grid. Names are compared in lower case.
@@ -91,7 +95,7 @@ Partial Public Class frmTransaction
                         dgvSelector.FirstDisplayedScrollingRowIndex = act - 1
                     End If
                 Case Keys.Down
-                    If act = tot Then Exit Sub
+                    If act >= tot - 1 Then Exit Sub
                     dgvSelector.ClearSelection()
                     dgvSelector.Rows(act + 1).Selected = True
                     ' Moving down from the first row selects the next row without scrolling.
