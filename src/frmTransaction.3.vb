@@ -49,7 +49,7 @@ Partial Public Class frmTransaction
 
                 Case "4", "5"
                     TLP.RowStyles(3).Height = 0
-                    TLPENTRADA.Visible = True
+                    TLPENTRADA.Visible = False
                     TLP.RowStyles(4).Height = 0
                     TLPSALIDA.Visible = False
                     TLP.RowStyles(5).Height = 64
@@ -60,7 +60,7 @@ Partial Public Class frmTransaction
 
                 Case "7"
                     TLP.RowStyles(3).Height = 0
-                    TLPENTRADA.Visible = True
+                    TLPENTRADA.Visible = False
                     TLP.RowStyles(4).Height = 0
                     TLPSALIDA.Visible = False
                     TLP.RowStyles(5).Height = 0
@@ -111,6 +111,7 @@ Partial Public Class frmTransaction
             dgvSelector.Focus()
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         Finally
             ' Finally runs even when a load step throws, so EnCarga is cleared and the screen
             ' unlocked either way. Focus ends on txtSearch, replacing the dgvSelector focus set
