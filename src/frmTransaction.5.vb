@@ -212,6 +212,7 @@ Partial Public Class frmTransaction
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             on_charge = False
         End Try
@@ -227,7 +228,7 @@ Partial Public Class frmTransaction
                 Dim ds As New DataSet
                 Dim adapter As New Odbc.OdbcDataAdapter
 
-                sql = "SELECT DISTINCT to_char(O.date, 'DD-MM-YYYY HH:mm') || ' ' || O.reference as name, O.date, O.reference FROM " & table & " WHERE 1=1 " & wherecompany & where & " ORDER BY O.date DESC"
+                sql = "SELECT DISTINCT to_char(O.date, 'DD-MM-YYYY HH24:MI') || ' ' || O.reference as name, O.date, O.reference FROM " & table & " WHERE 1=1 " & wherecompany & where & " ORDER BY O.date DESC"
 
                 adapter.SelectCommand = New Odbc.OdbcCommand(sql, conR)
                 adapter.Fill(ds)
