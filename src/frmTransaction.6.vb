@@ -112,7 +112,7 @@ Partial Public Class frmTransaction
             End Select
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -207,7 +207,7 @@ Partial Public Class frmTransaction
                     combo.ValueMember = "id"
             End Select
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -287,7 +287,7 @@ Partial Public Class frmTransaction
             adapter.Fill(ds)
             dgvSelector.Refresh()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             DesbloqueaPantalla(Me)
         End Try
@@ -304,7 +304,7 @@ Partial Public Class frmTransaction
             adapter.Fill(ds2)
             dgvBatch.Refresh()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             DesbloqueaPantalla(Me)
 
