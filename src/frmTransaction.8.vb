@@ -129,7 +129,7 @@ Partial Public Class frmTransaction
                             ' The batch and location are read from the selected batch-location
                             ' row, and its serials are then looked up by both.
                             ds = DameDataSet("warehouse_batchlocation", "batch_id, location_id", "id", dgvSelector.SelectedRows(0).Cells("id").Value, "", "")
-                            If Not ds Is Nothing And ds.Tables.Count > 0 Then
+                            If ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                                 ds2 = DameDataSet("warehouse_batchserialnumber", "id, sn", "1", "1", " AND batch_id = " + ds.Tables(0).Rows(0).Item("batch_id").ToString + " AND location_id = " + ds.Tables(0).Rows(0).Item("location_id").ToString, "")
 
                                 ' The dictionary is emptied before refilling so serials from the
@@ -211,7 +211,7 @@ Partial Public Class frmTransaction
 
                             Dim ds, ds2 As DataSet
                             ds = DameDataSet("warehouse_batchlocation", "batch_id, location_id", "id", dgvSelector.SelectedRows(0).Cells("id").Value, "", "")
-                            If Not ds Is Nothing And ds.Tables.Count > 0 Then
+                            If ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                                 ds2 = DameDataSet("warehouse_batchserialnumber", "id, sn", "1", "1", " AND batch_id = " + ds.Tables(0).Rows(0).Item("batch_id").ToString + " AND location_id = " + ds.Tables(0).Rows(0).Item("location_id").ToString, "")
                                 serials.Clear()
                             End If
@@ -230,6 +230,9 @@ Partial Public Class frmTransaction
             dgvSelector.ResumeLayout()
             DesbloqueaPantalla(frmMain)
         Catch ex As Exception
+            dgvSelector.ResumeLayout()
+            DesbloqueaPantalla(frmMain)
+            MsgBox(ex.Message)
 
         End Try
 
