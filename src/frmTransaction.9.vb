@@ -140,7 +140,7 @@ Partial Public Class frmTransaction
                     ' The note and PDF are requested only after the close succeeds. If the close
                     ' fails, the form stays open.
                     If CloseTransaction(transaction, tipoentrada) = True Then
-                        ' Any failure while generating the note or PDF is swallowed here. The
+                        ' Any failure while generating the note or PDF is reported here. The
                         ' transaction is already closed, so the shipment prompt and Me.Close still
                         ' run.
                         Try
@@ -178,6 +178,7 @@ Partial Public Class frmTransaction
                                 End If
                             End If
                         Catch ex As Exception
+                            MsgConfirma(Me, ex.Message, Color.LightPink, True)
                         End Try
 
                         ' In this path tipoentrada has not been checked yet, so only types 0 to 3
@@ -268,6 +269,7 @@ Partial Public Class frmTransaction
                                 End If
                             End If
                         Catch ex As Exception
+                            MsgConfirma(Me, ex.Message, Color.LightPink, True)
                         End Try
 
                         ' Only the first logistic transaction is handed over, after
