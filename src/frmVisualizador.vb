@@ -54,6 +54,10 @@ Public Class frmVisualizador
     End Sub
     Private Sub PISTOLA_DatosRecibidos(ByVal datos As String)
         Try
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New Action(Of String)(AddressOf PISTOLA_DatosRecibidos), datos)
+                Return
+            End If
             txtBusqueda.Text = datos
             FiltraTexto()
             ' Selecting all the text lets the next scan replace this one instead of being appended
@@ -381,16 +385,16 @@ Public Class frmVisualizador
                     e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                     'Draw the image over of the painted cell.
                     Dim bmp As Bitmap = My.Resources.box
-                    Dim ico As Icon = Icon.FromHandle(bmp.GetHicon())
-                    e.Graphics.DrawIcon(ico, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                    e.Graphics.DrawImage(bmp, e.CellBounds.Left + 4, e.CellBounds.Top + 4, bmp.Width, bmp.Height)
+                    bmp.Dispose()
                     e.Handled = True
                 End If
                 If dgvVisualizador.Rows(e.RowIndex).Cells("pack2").Value > 0 Then
                     e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                     'Draw the image over of the painted cell.
                     Dim bmp As Bitmap = My.Resources.box2
-                    Dim ico As Icon = Icon.FromHandle(bmp.GetHicon())
-                    e.Graphics.DrawIcon(ico, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                    e.Graphics.DrawImage(bmp, e.CellBounds.Left + 4, e.CellBounds.Top + 4, bmp.Width, bmp.Height)
+                    bmp.Dispose()
                     e.Handled = True
                 End If
             ElseIf nomColumna = "trading_offer" Then
@@ -398,8 +402,8 @@ Public Class frmVisualizador
                     e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                     'Draw the image over of the painted cell.
                     Dim bmp As Bitmap = My.Resources.star
-                    Dim ico As Icon = Icon.FromHandle(bmp.GetHicon())
-                    e.Graphics.DrawIcon(ico, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                    e.Graphics.DrawImage(bmp, e.CellBounds.Left + 4, e.CellBounds.Top + 4, bmp.Width, bmp.Height)
+                    bmp.Dispose()
                     e.Handled = True
                 End If
             ElseIf nomColumna = "country_flag" Then
@@ -410,8 +414,8 @@ Public Class frmVisualizador
                     e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                     'Draw the image over of the painted cell.
                     Dim bmp As Bitmap = New Bitmap(ficheroImagen)
-                    Dim ico As Icon = Icon.FromHandle(bmp.GetHicon())
-                    e.Graphics.DrawIcon(ico, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                    e.Graphics.DrawImage(bmp, e.CellBounds.Left + 4, e.CellBounds.Top + 4, bmp.Width, bmp.Height)
+                    bmp.Dispose()
                     e.Handled = True
                 End If
             ElseIf nomColumna = "selchk" Then
@@ -430,7 +434,9 @@ Public Class frmVisualizador
             Me.Enabled = True
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -443,7 +449,9 @@ Public Class frmVisualizador
             Me.Enabled = True
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
+            MsgBox(ex.Message)
         End Try
     End Sub
 
