@@ -125,8 +125,16 @@ Partial Module modBD
                         ' so the copies and the close are committed or rolled back together.
                         comm.ExecuteNonQuery()
 
+                    Else
+                        trans = conR.BeginTransaction
+                        comm.Connection = conR
+                        comm.Transaction = trans
+                        comm.CommandText = sSQL
+                        comm.ExecuteNonQuery()
                     End If
 
+                Case Else
+                    Return False
 
             End Select
 
@@ -251,8 +259,16 @@ Partial Module modBD
                         comm.CommandText = sSQL
                         comm.ExecuteNonQuery()
 
+                    Else
+                        trans = conR.BeginTransaction
+                        comm.Connection = conR
+                        comm.Transaction = trans
+                        comm.CommandText = sSQL
+                        comm.ExecuteNonQuery()
                     End If
 
+                Case Else
+                    Return False
 
             End Select
 
