@@ -61,11 +61,10 @@ Partial Module modBD
             Dim Da As New OdbcDataAdapter
             Da.SelectCommand = New OdbcCommand(Consulta, conR)
             Da.Fill(Ds)
-            If Ds.Tables(0).Rows.Count = 1 Then
-                Return CBool(Ds.Tables(0).Rows(0)("num"))
-            Else
-                Return False
-            End If
+            For Each row As DataRow In Ds.Tables(0).Rows
+                If Not IsDBNull(row("num")) AndAlso CBool(row("num")) Then Return True
+            Next
+            Return False
         Catch ex As Exception
             Return False
         End Try
