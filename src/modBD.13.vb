@@ -288,7 +288,7 @@ Partial Module modBD
                     Dim productratesaleid As String = DameDato("products_productratesale", "id", "1", "1", " AND product_id = " & r("product_id") & " AND rate_id = " & rate_id, "")
 
                     'Actualización de la linea
-                    ActualizaLineaTarifa(r("id"), productratesaleid, rate_id)
+                    If productratesaleid <> "" Then ActualizaLineaTarifa(r("id"), productratesaleid, rate_id)
                 Next
             End If
 
