@@ -109,7 +109,7 @@ Partial Module modBD
 
             ' The suffix is zero-padded to four digits, so sorting by text within one day also
             ' sorts by number. That lets ORDER BY DESC LIMIT 1 pick the highest.
-            Dim sSQLRowCmd As String = "SELECT CAST(RIGHT(reference,4) as int) + 1 As NewNum FROM warehouse_transaction WHERE company_id = 1 AND " & _
+            Dim sSQLRowCmd As String = "SELECT CAST(RIGHT(reference,4) as int) + 1 As NewNum FROM warehouse_transaction WHERE company_id = " & My.Settings.Company & " AND " & _
                                        "reference LIKE 'WHT/" & lst_type_of(in0_out1_move2_ti3_to4_r7).ToString & "/" & Now.Year.ToString.Substring(2, 2) & _
                                        Microsoft.VisualBasic.Right("0" & Now.Month.ToString, 2) & Microsoft.VisualBasic.Right("0" & Now.Day.ToString, 2) & "%' ORDER BY reference DESC LIMIT 1"
 
