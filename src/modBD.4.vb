@@ -9,18 +9,18 @@ Partial Module modBD
             Dim pdSDataAdapter As New Odbc.OdbcDataAdapter
             ' The four-digit zero-padded suffix makes text order match numeric order within one
             ' prefix. For example, a last batch of "...-0007" gives 8.
-            Dim pdSSQLString As String = "SELECT CAST(RIGHT(batch,4) as int) + 1 As NewNum FROM warehouse_batch WHERE company_id = 1 AND batch LIKE ? ORDER BY batch DESC LIMIT 1"
+            Dim pdSSQLString As String = "SELECT CAST(RIGHT(batch,4) as int) + 1 As NewNum FROM warehouse_batch WHERE company_id = " & My.Settings.Company & " AND batch LIKE ? ORDER BY batch DESC LIMIT 1"
             pdSDataAdapter.SelectCommand = New Odbc.OdbcCommand(pdSSQLString, conR)
             pdSDataAdapter.SelectCommand.Parameters.AddWithValue("@batch", If(batchstarts, "") & "%")
             pdSDataAdapter.Fill(pdSDataSet)
-            ' Returns 1 when no batch has this prefix yet, and also on any error.
+            ' Returns 1 when no batch has this prefix yet. Errors are passed on to the caller.
             If pdSDataSet.Tables(0).Rows.Count > 0 Then
                 Return CInt(pdSDataSet.Tables(0).Rows(0).Item("NewNum"))
             Else
                 Return 1
             End If
         Catch ex As Exception
-            Return 1
+            Throw
         End Try
     End Function
     Public Function DameBatch(codebar As String) As String
