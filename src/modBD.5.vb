@@ -110,7 +110,11 @@ Partial Module modBD
                         sqlUpdateLocationSN = sqlUpdateLocationSN & "SET location_id = " & destination_id & " "
                         ' The batch filter keeps the move to serials of this batch, even if other
                         ' ids were selected.
-                        sqlUpdateLocationSN = sqlUpdateLocationSN & "WHERE id IN (" & parametro & ") AND batch_id = " & batch_id
+                        If tipoentrada = "5" Then
+                            sqlUpdateLocationSN = sqlUpdateLocationSN & "WHERE sn IN (SELECT sn FROM warehouse_traceserialnumber WHERE id IN (" & parametro & ")) AND batch_id = " & batch_id
+                        Else
+                            sqlUpdateLocationSN = sqlUpdateLocationSN & "WHERE id IN (" & parametro & ") AND batch_id = " & batch_id
+                        End If
                     End If
 
                     Dim sqlUpdateDelivery As String = ""
@@ -313,7 +317,7 @@ Partial Module modBD
 
             End Select
 
-            myTrans.Commit()
+            If myTrans IsNot Nothing Then myTrans.Commit()
 
         Catch ex As Exception
             MsgBox("Error: " & ex.Message)
