@@ -7,7 +7,8 @@ Imports System.Drawing
 Module modFont
     ''' <summary>
     ''' One collection is shared by every caller. Each loader replaces it with a new collection that
-    ''' holds only its own font.
+    ''' holds only its own font. The font memory the loaders allocate is never freed, because the
+    ''' collection keeps reading it.
     ''' </summary>
     Private _pfc As PrivateFontCollection = Nothing
 
@@ -39,7 +40,6 @@ Module modFont
             Dim fontMemPointer As IntPtr = Marshal.AllocCoTaskMem(My.Resources.digital_7.Length)
             Marshal.Copy(My.Resources.digital_7, 0, fontMemPointer, My.Resources.digital_7.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.digital_7.Length)
-            Marshal.FreeCoTaskMem(fontMemPointer)
 
         Catch fex As Exception
 
@@ -57,7 +57,6 @@ Module modFont
             Dim fontMemPointer As IntPtr = Marshal.AllocCoTaskMem(My.Resources.EAN_13.Length)
             Marshal.Copy(My.Resources.EAN_13, 0, fontMemPointer, My.Resources.EAN_13.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.EAN_13.Length)
-            Marshal.FreeCoTaskMem(fontMemPointer)
 
         Catch fex As Exception
 
@@ -78,7 +77,6 @@ Module modFont
             Dim fontMemPointer As IntPtr = Marshal.AllocCoTaskMem(My.Resources.ResourceManager.GetObject(font).Length)
             Marshal.Copy(My.Resources.ResourceManager.GetObject(font), 0, fontMemPointer, My.Resources.ResourceManager.GetObject(font).Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.ResourceManager.GetObject(font).Length)
-            Marshal.FreeCoTaskMem(fontMemPointer)
 
         Catch fex As Exception
 
