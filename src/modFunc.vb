@@ -99,6 +99,7 @@ Module modFunc
         End Try
     End Sub
     Private Sub GuardaCountFamilias()
+        Dim filtroAnterior As String = bsProductos.Filter
         Try
             Dim cont As Integer = 1
             For Each dr As DataRow In dsFamilias.Rows
@@ -110,6 +111,8 @@ Module modFunc
             Next
         Catch ex As Exception
             ProgressPercent = 100
+        Finally
+            bsProductos.Filter = filtroAnterior
         End Try
     End Sub
     Public Sub CargaDSLocations()
@@ -184,6 +187,7 @@ Module modFunc
         conf.lblMensaje.Text = msj
         conf.OnlyOK = OnlyOK
         conf.ShowDialog()
+        conf.Dispose()
 
         Return frmConfirmaReturn
     End Function
@@ -195,6 +199,7 @@ Module modFunc
         frmFechaReturn = CDate(Fecha.ToShortDateString)
 
         sel.ShowDialog()
+        sel.Dispose()
 
         Return frmFechaReturn
     End Function
@@ -308,6 +313,7 @@ Module modFunc
 
         Select Case letraOrg
             Case "K", "R", "P", "Q", "S"
+                If suma = 0 Then suma = 10
                 suma = suma + 64
                 numero_CIF = Chr(suma)
             Case "X", "Y", "Z"
@@ -1287,8 +1293,11 @@ Module modFunc
                     I = New Bitmap(ImageList1.Images(DameDato("warehouse_location", "type_of", "id", DirectCast(cmbDestino.Items(e.Index), DataRowView).Row.Item(0), "", "") & IIf(DameDato("warehouse_location", "return_product", "id", DirectCast(cmbDestino.Items(e.Index), DataRowView).Row.Item(0)), "B", "")), New Size(16, 16))
                     'Dibujamos los iconos y textos recortando por sus lados izquierdos sumando 32 pixels
                     e.Graphics.DrawImage(I, New PointF(e.Bounds.Left, e.Bounds.Top + 1))
+                    I.Dispose()
                 End If
-                e.Graphics.DrawString(DirectCast(cmbDestino.Items(e.Index), DataRowView).Row.Item(1), e.Font, New SolidBrush(e.ForeColor), e.Bounds.Left + 32, e.Bounds.Top)
+                Using br As New SolidBrush(e.ForeColor)
+                    e.Graphics.DrawString(DirectCast(cmbDestino.Items(e.Index), DataRowView).Row.Item(1), e.Font, br, e.Bounds.Left + 32, e.Bounds.Top)
+                End Using
             End If
 
 
@@ -1322,7 +1331,7 @@ Module modFunc
             client.Credentials = New System.Net.NetworkCredential(Session.User, Session.Pass)
             client.DownloadFile("http://erp.example/warehouse/api/company/" & My.Settings.Company & "/batch/tag/transaction/41/quantity/10/", "pdf.pdf")
             If System.IO.File.Exists("pdf.pdf") Then
-                System.Diagnostics.Process.Start(Application.StartupPath() & "\pdf.pdf")
+                System.Diagnostics.Process.Start(System.IO.Path.GetFullPath("pdf.pdf"))
             End If
         Catch ex As Exception
 
@@ -1487,6 +1496,7 @@ Module modFunc
                         streamResponse.Close()
                         Return strResp
                     Case Else
+                        response.Close()
                         Return ""
                 End Select
             Catch ex As Exception
@@ -1785,7 +1795,7 @@ Module modFunc
             End With 'Añade configuración a la hoja
             If pdf Then
                 sheet.ExportAsFixedFormat(0, Application.StartupPath & "\pdf.pdf", 0, True, True, 1, 10, False)
-                If System.IO.File.Exists("pdf.pdf") Then
+                If System.IO.File.Exists(Application.StartupPath & "\pdf.pdf") Then
                     ' Mono no abre un documento con Process.Start(fichero) (no llega a xdg-open): se abre con xdg-open.
                     System.Diagnostics.Process.Start("xdg-open", """" & IO.Path.Combine(Application.StartupPath(), "pdf.pdf") & """")
                 End If
