@@ -28,7 +28,7 @@ Module modMain
             Dim wc As New WebClient
             wc.DownloadFile(url_updates + "/updates.txt", Application.LocalUserAppDataPath + "\updates.txt")
             If File.Exists(Application.LocalUserAppDataPath + "\updates.txt") Then
-                Dim version As String = My.Computer.FileSystem.ReadAllText(Application.LocalUserAppDataPath + "\updates.txt")
+                Dim version As String = My.Computer.FileSystem.ReadAllText(Application.LocalUserAppDataPath + "\updates.txt").Trim
                 Dim setupName As String = "setup_" + version + ".exe"
                 If setupName.IndexOfAny(Path.GetInvalidFileNameChars()) >= 0 Then
                     Return result
