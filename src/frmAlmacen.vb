@@ -726,8 +726,8 @@ Public Class frmAlmacen
                     If e.Value Then
                         e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                         Dim img As System.Drawing.Bitmap = My.Resources.star
-                        Dim icon1 As Drawing.Icon = Drawing.Icon.FromHandle(img.GetHicon())
-                        e.Graphics.DrawIcon(icon1, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                        e.Graphics.DrawImage(img, e.CellBounds.Left + 4, e.CellBounds.Top + 4, img.Width, img.Height)
+                        img.Dispose()
                         e.Handled = True
                     End If
             End Select

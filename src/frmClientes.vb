@@ -284,23 +284,23 @@ Public Class frmClientes
                         If dgvClientes.Rows(e.RowIndex).Cells("pack1").Value > 1 Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             Dim bmp As Bitmap = My.Resources.box
-                            Dim icono As Icon = System.Drawing.Icon.FromHandle(bmp.GetHicon)
-                            e.Graphics.DrawIcon(icono, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(bmp, e.CellBounds.Left + 4, e.CellBounds.Top + 4, bmp.Width, bmp.Height)
+                            bmp.Dispose()
                             e.Handled = True
                         End If
                         If dgvClientes.Rows(e.RowIndex).Cells("pack2").Value > 0 Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             Dim bmp As Bitmap = My.Resources.box2
-                            Dim icono As Icon = System.Drawing.Icon.FromHandle(bmp.GetHicon)
-                            e.Graphics.DrawIcon(icono, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(bmp, e.CellBounds.Left + 4, e.CellBounds.Top + 4, bmp.Width, bmp.Height)
+                            bmp.Dispose()
                             e.Handled = True
                         End If
                     Case "units"
                         If dgvClientes.Rows(e.RowIndex).Cells("units_conversion").Value <> 1 And dgvClientes.Rows(e.RowIndex).Cells("units_conversion").Value <> 0 Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             Dim bmp As Bitmap = My.Resources.move_arrow
-                            Dim icono As Icon = System.Drawing.Icon.FromHandle(bmp.GetHicon)
-                            e.Graphics.DrawIcon(icono, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(bmp, e.CellBounds.Left + 4, e.CellBounds.Top + 4, bmp.Width, bmp.Height)
+                            bmp.Dispose()
                             e.Handled = True
                         End If
                 End Select

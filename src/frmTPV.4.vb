@@ -304,9 +304,7 @@ Partial Public Class frmTPV
         Try
 
             Dim _bm As Bitmap
-            Dim _ic As Icon
             Dim _bm2 As Bitmap
-            Dim _ic2 As Icon
 
             If e.RowIndex >= 0 Then
                 Select Case dgvTicket.Columns(e.ColumnIndex).Name
@@ -316,8 +314,8 @@ Partial Public Class frmTPV
                         If (dgvTicket.Rows(e.RowIndex).Cells("units_conversion").Value <> 1 And dgvTicket.Rows(e.RowIndex).Cells("units_conversion").Value <> 0) Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             Dim _bm3 As Bitmap = My.Resources.move_arrow
-                            Dim _ic3 As Icon = Icon.FromHandle(_bm3.GetHicon())
-                            e.Graphics.DrawIcon(_ic3, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(_bm3, e.CellBounds.Left + 4, e.CellBounds.Top + 4, _bm3.Width, _bm3.Height)
+                            _bm3.Dispose()
                             e.Handled = True
                         End If
                         ' While quantity is being edited, the quantity cells take the edit colour.
@@ -328,8 +326,8 @@ Partial Public Class frmTPV
                         If (dgvTicket.Rows(e.RowIndex).Cells("pack1").Value > 1) Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             _bm = My.Resources.box
-                            _ic = Icon.FromHandle(_bm.GetHicon())
-                            e.Graphics.DrawIcon(_ic, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(_bm, e.CellBounds.Left + 4, e.CellBounds.Top + 4, _bm.Width, _bm.Height)
+                            _bm.Dispose()
                             e.Handled = True
                         End If
                         ' When both pack conditions hold, this second icon is drawn over the first
@@ -337,16 +335,16 @@ Partial Public Class frmTPV
                         If (dgvTicket.Rows(e.RowIndex).Cells("pack2").Value > 0) Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             _bm2 = My.Resources.box2
-                            _ic2 = Icon.FromHandle(_bm2.GetHicon())
-                            e.Graphics.DrawIcon(_ic2, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(_bm2, e.CellBounds.Left + 4, e.CellBounds.Top + 4, _bm2.Width, _bm2.Height)
+                            _bm2.Dispose()
                             e.Handled = True
                         End If
                     Case "discount_tax_union"
                         If (dgvTicket.Rows(e.RowIndex).Cells("discount_tax").Value <> 0) Then
                             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
                             Dim _bm4 As Bitmap = My.Resources.star
-                            Dim _ic4 As Icon = Icon.FromHandle(_bm4.GetHicon())
-                            e.Graphics.DrawIcon(_ic4, e.CellBounds.Left + 4, e.CellBounds.Top + 4)
+                            e.Graphics.DrawImage(_bm4, e.CellBounds.Left + 4, e.CellBounds.Top + 4, _bm4.Width, _bm4.Height)
+                            _bm4.Dispose()
                             e.Handled = True
                         End If
                 End Select
