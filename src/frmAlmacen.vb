@@ -44,6 +44,10 @@ Public Class frmAlmacen
     End Sub
     Private Sub PISTOLA_DatosRecibidos(ByVal datos As String)
         Try
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New Action(Of String)(AddressOf PISTOLA_DatosRecibidos), datos)
+                Return
+            End If
             ' Scanner input is ignored while any of these four forms is open, so a scan meant for
             ' that dialog does not also filter this grid. Forms are matched by Name, not by type.
             Dim countFrmActive As Integer = Application.OpenForms().Cast(Of Form).Where(Function(frmChild) frmChild.Name = ("frmVisualizador")).Count

@@ -57,6 +57,10 @@ Partial Public Class frmTPV
     End Sub
     Private Sub PISTOLA_DatosRecibidos(ByVal datos As String)
         Try
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New Action(Of String)(AddressOf PISTOLA_DatosRecibidos), datos)
+                Return
+            End If
             ' The scanned text is looked up as a barcode. An unknown code gives an empty pid and
             ' nothing is added.
             Dim pid As String = DameDato("products_gtincode", "product_id", "code", datos)
