@@ -186,6 +186,8 @@ Public Class ClientesTests
         frm.txtNombreComercial.Text = "Talleres Ebro"
         frm.cmbTipoIF.SelectedValue = 2
         frm.txtIF.Text = "A12345674"
+        ' Las letras de control K, P, Q, R y S dan J para un dígito de control 0.
+        Assert.True(Verificar_CIF("P2807901J"))
         frm.cmbTipoResidencia.SelectedValue = "R"
         frm.cmbTipoCalle.SelectedIndex = 2
         frm.txtCiudad.Text = "Huesca"
@@ -212,8 +214,12 @@ Public Class ClientesTests
 
         frm.cmdEdit.PerformClick()
         frm.txtTelefono.Text = "976 000 222"
+        frm.chkDistribuidor.Checked = True
+        ' Volver a la ventana en plena edición no borra lo tecleado.
+        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {EventArgs.Empty})
         frm.cmdSave.PerformClick()
         Assert.Equal("976 000 222", BD.Valor("SELECT telephone FROM customers_customer WHERE id = " & id, modMain.conL))
+        Assert.Equal("1", BD.Valor("SELECT dealer FROM customers_customer WHERE id = " & id, modMain.conL).ToString)
         Assert.Equal("Cliente Prueba " & apellido, BD.Valor("SELECT corporate_name FROM customers_customer WHERE id = " & id, modMain.conL))
         Assert.Equal("976 000 222", frm.txtTelefono.Text)
         frm.Close()

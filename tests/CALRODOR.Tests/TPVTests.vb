@@ -317,13 +317,21 @@ Public Class TPVTests
             Assert.True(p.cmdOk.Enabled)
             Assert.False(p.cmdCredito.Enabled)
 
-            Dim confirma = AlAbrir(Of frmConfirma)(Sub(c) c.cmdOK.PerformClick(), 3)
+            Dim confirma = AlAbrir(Of frmConfirma)(Sub(c) c.cmdOK.PerformClick(), 4)
             p.cmdDeshacer.PerformClick()
             Espera()
             Assert.Equal(0, pagos())
             p.cmdTarjeta.PerformClick()
             Tecla(p, Keys.Enter)
             Assert.Equal(1, CInt(BD.Valor("SELECT COUNT(*) FROM sales_payment WHERE card AND amount = 4.84 AND cashier_id = " & Cajero, modMain.conL)))
+            p.cmdDeshacer.PerformClick()
+            ' Con 3 pagados con tarjeta, otros 3 pasan de los 1,84 pendientes y se ignoran.
+            For Each vez In {1, 2}
+                p.cmdTarjeta.PerformClick()
+                p.txtEditor.Text = "3"
+                Tecla(p, Keys.Enter)
+            Next
+            Assert.Equal(3D, CDec(BD.Valor("SELECT SUM(amount) FROM sales_payment WHERE card AND cashier_id = " & Cajero, modMain.conL)))
             p.cmdDeshacer.PerformClick()
             p.cmdCredito.PerformClick()
             Tecla(p, Keys.Enter)
