@@ -87,6 +87,11 @@ Public Class TransaccionesTests
         modBD.EliminaExpedicionMercancia("2", traza, 4, 5, "103", 2, 2, 1, linea, "", 1)
         Assert.Equal(2D, Num("SELECT quantity_pending FROM sales_saleorderline WHERE id = " & linea))
         Assert.Equal(antes, Num("SELECT stock FROM warehouse_batchlocation WHERE batch_id = 4 AND location_id = 5"))
+        ' Un paquete con sus dos hijos en la transacción, uno aún pendiente: quedan hijos por servir.
+        Dim padre As Integer = BD.Valor("INSERT INTO sales_saleorderline (sale_order_id, product_id, description, quantity, quantity_pending, unit_of_measure_id) VALUES (1, 106, 'Kit', 1, 1, 1) RETURNING id")
+        BD.Valor("WITH h AS (INSERT INTO sales_saleorderline (sale_order_id, father_id, product_id, description, quantity, quantity_pending, unit_of_measure_id) VALUES (1, " & padre & ", 101, 'Tornillos', 2, 0, 1), (1, " & padre & ", 103, 'Leche', 2, 1, 1) RETURNING id) " &
+                 "INSERT INTO warehouse_trace (company_id, date, transaction_id, batch_id, source_id, destination_id, stock, units, sale_order_line_id) SELECT 1, now(), " & t & ", 1, 5, 3, 1, 1, id FROM h")
+        Assert.True(modBD.SonsPendingTransaction(t.ToString))
     End Sub
 
     <Fact>
@@ -118,7 +123,14 @@ Public Class TransaccionesTests
         Dim transito As Integer = BD.Valor("INSERT INTO warehouse_trace (company_id, date, transaction_id, batch_id, source_id, destination_id, stock, units, stock_pending, units_pending, request_transfer_id) VALUES (1, now(), 4, 7, 22, 12, 10, 10, 10, 10, 3) RETURNING id")
         Dim recibido As Decimal = Num("SELECT quantity_received FROM warehouse_requesttransfer WHERE id = 3")
         Dim enRecepcion As Decimal = Num("SELECT stock FROM warehouse_batchlocation WHERE batch_id = 7 AND location_id = 2")
+        ' Una serie en tránsito: se elige por su fila en la traza, que tiene otro id que la del lote.
+        Dim enTraza As Integer = BD.Valor("INSERT INTO warehouse_traceserialnumber (sn, stock, trace_id) VALUES ('SN-PRUEBA-T', 1, " & transito & ") RETURNING id")
+        Dim serie As Integer = BD.Valor("INSERT INTO warehouse_batchserialnumber (sn, stock, batch_id, location_id) VALUES ('SN-PRUEBA-T', 1, 7, 12) RETURNING id")
+        If serie = enTraza Then serie = BD.Valor("UPDATE warehouse_batchserialnumber SET id = nextval(pg_get_serial_sequence('warehouse_batchserialnumber', 'id')) WHERE id = " & serie & " RETURNING id")
+        modMain.frmSelectorMultipleReturn.Add(enTraza, "SN-PRUEBA-T")
         modBD.MovimientoMercancia("5", transito, 4, "101", "7", 4, 12, 2, 1, t, "3")
+        modMain.frmSelectorMultipleReturn.Clear()
+        Assert.Equal(2, CInt(BD.Valor("SELECT location_id FROM warehouse_batchserialnumber WHERE id = " & serie)))
         Assert.Equal(6D, Num("SELECT stock_pending FROM warehouse_trace WHERE id = " & transito))
         Assert.Equal(recibido + 4, Num("SELECT quantity_received FROM warehouse_requesttransfer WHERE id = 3"))
         Assert.Equal(enRecepcion + 4, Num("SELECT stock FROM warehouse_batchlocation WHERE batch_id = 7 AND location_id = 2"))
