@@ -44,7 +44,11 @@ Public Class BaseDatosTests
         BD.Valor("INSERT INTO warehouse_transaction (reference, type_of, date, close, company_id, location_id) VALUES ('WHT/TI/" & hoy & "-0007', 3, now(), false, 1, 1)")
         Try
             Assert.Equal(8, modBD.NewTransactionID(3))
+            ' Otra empresa numera las suyas.
+            CALRODOR.My.Settings.Company = "2"
+            Assert.Equal(1, modBD.NewTransactionID(3))
         Finally
+            CALRODOR.My.Settings.Company = "1"
             BD.Valor("DELETE FROM warehouse_transaction WHERE reference = 'WHT/TI/" & hoy & "-0007'")
         End Try
     End Sub
