@@ -1,4 +1,4 @@
-' Clientes (issue 9): la pantalla frmClientes en modo TPV como mantenimiento y como selector, las
+' Clientes: la pantalla frmClientes en modo TPV como mantenimiento y como selector, las
 ' comprobaciones de ValidacionCliente, CreaCliente y ModificaCliente en la base local y el aviso del
 ' cliente nuevo por socket al sustituto stubs/SocketStub (scripts/socket_stub.sh lo arranca; puerto
 ' CALRODOR_SOCKET_PORT, 9999 por defecto). Cada prueba crea sus propios clientes.

@@ -1,4 +1,4 @@
-' Configuración (issue 4): la pantalla frmConfig abierta desde el menú de frmMain, el guardado de
+' Configuración: la pantalla frmConfig abierta desde el menú de frmMain, el guardado de
 ' los ajustes, la prueba de conexión, el tique de clsTicket (vista previa e impresión) y el cajón.
 ' Las colas de CUPS Tiquet y Etiquetas (scripts/impresoras.sh) guardan cada trabajo en
 ' /var/spool/calrodor/<cola>/<número de trabajo>.prn.
