@@ -108,13 +108,13 @@ Public Class WinSockClient
                 If Stm.Read(data, 0, data.Length) = 0 Then
                     Throw New IO.IOException("La conexión fue cerrada por el host")
                 End If
-                ' A reply ends at ACK (6), ETX (3) or "!"; the terminator is dropped, so "OK!"
+                ' A reply ends at ACK, ETX or NAK ("!"); the terminator is dropped, so "OK!"
                 ' returns "OK".
-                If System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(6) And System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> "!"c And System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(3) Then
+                If System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(ACK) And System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(NAK) And System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(ETX) Then
                     m_lista += System.Text.Encoding.ASCII.GetString(data).ToCharArray().First
                 End If
 
-            Loop While System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(6) And System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> "!"c And System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(3)
+            Loop While System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(ACK) And System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(NAK) And System.Text.Encoding.ASCII.GetString(data).ToCharArray().First <> ChrW(ETX)
             Return m_lista
 
         Catch ex As Exception
