@@ -177,7 +177,7 @@ Partial Public Class frmTransaction
                         rowNew("id") = 0
                         rowNew("name") = Traduce("todas")
                         setUB.Tables(0).Rows.Add(rowNew)
-                        ' "Todas" va la primera (frmTransaction.4 filtra por las demás posiciones).
+                        ' "Todas" va la primera (CargaTransaction filtra por las demás posiciones).
                         setUB.Tables(0).Columns.Add("todas_oculto", GetType(Boolean), "id = 0")
                     End If
                     combo.DataSource = New DataView(setUB.Tables(0), "", IIf(todos, "todas_oculto DESC, name", "name"), DataViewRowState.CurrentRows)
@@ -199,7 +199,7 @@ Partial Public Class frmTransaction
                         rowNew("id") = 0
                         rowNew("name") = Traduce("todas")
                         setUB.Tables(0).Rows.Add(rowNew)
-                        ' "Todas" va la primera (frmTransaction.4 filtra por las demás posiciones).
+                        ' "Todas" va la primera (CargaTransaction filtra por las demás posiciones).
                         setUB.Tables(0).Columns.Add("todas_oculto", GetType(Boolean), "id = 0")
                     End If
                     combo.DataSource = New DataView(setUB.Tables(0), "", IIf(todos, "todas_oculto DESC, name", "name"), DataViewRowState.CurrentRows)
