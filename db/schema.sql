@@ -640,7 +640,7 @@ CREATE TABLE logistics_setting_country (
 
 -- ---------------------------------------------------------------- functions
 -- "id,id,...," of the active descendants of a location (each child's subtree before the child),
--- then the location itself; the same text LocationChildren (modBD.11.vb) builds.
+-- then the location itself; the same text LocationChildren (modBD_Locations.vb) builds.
 CREATE FUNCTION location_children(loc integer) RETURNS text
 LANGUAGE plpgsql STABLE AS $$
 DECLARE

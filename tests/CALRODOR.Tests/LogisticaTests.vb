@@ -1,5 +1,5 @@
 ' Logística: la preparación del envío de salidas cerradas desde frmMain y las rutinas de
-' modBD.3/modBD.16 tal como las llama la pantalla. Cada prueba crea sus propias salidas cerradas
+' modBD_NewLogistic/modBD_Logistics tal como las llama la pantalla. Cada prueba crea sus propias salidas cerradas
 ' (pedido de venta PV-2026-0000 de la demo, B2B a España) y las borra al terminar.
 Public Class LogisticaTests
     Implements IDisposable
