@@ -111,7 +111,7 @@ Partial Public Class frmTransaction
             dgvSelector.Focus()
 
         Catch ex As Exception
-            System.Windows.Forms.MessageBox.Show(ex.Message, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' Finally runs even when a load step throws, so EnCarga is cleared and the screen
             ' unlocked either way. Focus ends on txtSearch, replacing the dgvSelector focus set

@@ -116,7 +116,7 @@ Partial Public Class frmTransaction
 
                 If Not IsNothing(DtPedidos) AndAlso DtPedidos.Rows.Count > 0 Then
 
-                    Dim stockUsado As New System.Collections.Generic.Dictionary(Of String, Double)
+                    Dim stockUsado As New Dictionary(Of String, Double)
 
                     For Each rowPedido As DataRow In DtPedidos.Rows
 
