@@ -111,7 +111,7 @@ Partial Public Class frmTransaction
                             If dsBatch IsNot Nothing AndAlso dsBatch.Tables.Count > 0 AndAlso dsBatch.Tables(0).Rows.Count > 0 Then
                                 MovimientoMercancia(tipoentrada, trace_id, FormatNumber(UsrStockUnits3.Stock.Value, UsrStockUnits3.Stock.DecimalPlaces), product_id, dsBatch.Tables(0).Rows(0).Item("batch_id").ToString, FormatNumber(UsrStockUnits3.Units.Value, UsrStockUnits3.Units.DecimalPlaces), dsBatch.Tables(0).Rows(0).Item("location_id").ToString, cmbDestino3.SelectedValue, measure_id, transaction)
                             Else
-                                Throw New InvalidOperationException("No batch location found for id " & trace_id)
+                                Throw New InvalidOperationException(Traduce("no_posible"))
                             End If
 
                         End If
