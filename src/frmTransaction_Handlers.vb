@@ -524,13 +524,11 @@ Partial Public Class frmTransaction
 
             End If
 
-            Me.Enabled = True
-            Cursor.Current = System.Windows.Forms.Cursors.Default
-
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
             Me.Enabled = True
             Cursor.Current = System.Windows.Forms.Cursors.Default
-            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -556,13 +554,11 @@ Partial Public Class frmTransaction
 
             End If
 
-            Me.Enabled = True
-            Cursor.Current = System.Windows.Forms.Cursors.Default
-
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
             Me.Enabled = True
             Cursor.Current = System.Windows.Forms.Cursors.Default
-            MsgBox(ex.Message)
         End Try
     End Sub
 End Class

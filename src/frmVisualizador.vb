@@ -431,12 +431,11 @@ Public Class frmVisualizador
             Me.Cursor = Cursors.WaitCursor
             Me.Enabled = False
             GridAExcel(dgvVisualizador, lblTexto.Text, False)
-            Me.Enabled = True
-            Me.Cursor = Cursors.Default
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
             Me.Enabled = True
             Me.Cursor = Cursors.Default
-            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -446,12 +445,11 @@ Public Class frmVisualizador
             Me.Enabled = False
             ' The last argument chooses PDF (True) or spreadsheet (False).
             GridAExcel(dgvVisualizador, lblTexto.Text, True)
-            Me.Enabled = True
-            Me.Cursor = Cursors.Default
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
             Me.Enabled = True
             Me.Cursor = Cursors.Default
-            MsgBox(ex.Message)
         End Try
     End Sub
 
