@@ -62,10 +62,10 @@ Partial Module modBD
                                    "id, stock, units, '" & Now.ToString & "' As date, batch_id, company_id, " & almacen & " As destination_id, purchase_order_line_id, sale_order_line_id, " & _
                                    "destination_id As source_id, transaction_id, request_transfer_id", "transaction_id", transaction_id, " AND destination_id <> " & almacen, "")
 
+                    trans = conR.BeginTransaction
+                    comm.Connection = conR
+                    comm.Transaction = trans
                     If ds IsNot Nothing Then
-                        trans = conR.BeginTransaction
-                        comm.Connection = conR
-                        comm.Transaction = trans
                         '----------------------------------------------------------------------------------
                         For Each row In ds.Tables(0).Rows
                             '-- Insertando
@@ -119,19 +119,13 @@ Partial Module modBD
                         Next
                         '----------------------------------------------------------------------------------
 
-                        '---- Cerrando la transaccion
-                        comm.CommandText = sSQL
-                        ' The closing update runs last, in the same transaction as all the copies,
-                        ' so the copies and the close are committed or rolled back together.
-                        comm.ExecuteNonQuery()
-
-                    Else
-                        trans = conR.BeginTransaction
-                        comm.Connection = conR
-                        comm.Transaction = trans
-                        comm.CommandText = sSQL
-                        comm.ExecuteNonQuery()
                     End If
+
+                    '---- Cerrando la transaccion
+                    comm.CommandText = sSQL
+                    ' The closing update runs last, in the same transaction as all the copies,
+                    ' so the copies and the close are committed or rolled back together.
+                    comm.ExecuteNonQuery()
 
                 Case Else
                     Return False
@@ -209,10 +203,10 @@ Partial Module modBD
                                    "id, stock, units, '" & Now.ToString & "' As date, batch_id, company_id, " & almacen & " As destination_id, purchase_order_line_id, sale_order_line_id, " & _
                                    "destination_id As source_id, transaction_id, request_transfer_id", "1", "1", " AND transaction_id IN (" & String.Join(",", transactions) & ") AND destination_id <> " & almacen, "")
 
+                    trans = conR.BeginTransaction
+                    comm.Connection = conR
+                    comm.Transaction = trans
                     If ds IsNot Nothing Then
-                        trans = conR.BeginTransaction
-                        comm.Connection = conR
-                        comm.Transaction = trans
                         '----------------------------------------------------------------------------------
                         For Each row In ds.Tables(0).Rows
                             '-- Insertando
@@ -255,17 +249,11 @@ Partial Module modBD
                         Next
                         '----------------------------------------------------------------------------------
 
-                        '---- Cerrando la transaccion
-                        comm.CommandText = sSQL
-                        comm.ExecuteNonQuery()
-
-                    Else
-                        trans = conR.BeginTransaction
-                        comm.Connection = conR
-                        comm.Transaction = trans
-                        comm.CommandText = sSQL
-                        comm.ExecuteNonQuery()
                     End If
+
+                    '---- Cerrando la transaccion
+                    comm.CommandText = sSQL
+                    comm.ExecuteNonQuery()
 
                 Case Else
                     Return False
