@@ -162,8 +162,9 @@ Partial Public Class frmTransaction
                                 If exist <= 0 Then Exit For
 
                                 Dim idBl As String = RowBl.Item("id").ToString
-                                Dim disponible As Double = RowBl.Item("stock")
-                                If stockUsado.ContainsKey(idBl) Then disponible -= stockUsado(idBl)
+                                Dim usado As Double = 0
+                                stockUsado.TryGetValue(idBl, usado)
+                                Dim disponible As Double = RowBl.Item("stock") - usado
                                 If disponible <= 0 Then Continue For
 
                                 Dim quantity_stock As Integer = 0
@@ -190,7 +191,7 @@ Partial Public Class frmTransaction
 
 
                                 exist = exist - quantity_stock
-                                stockUsado(idBl) = RowBl.Item("stock") - disponible + quantity_stock
+                                stockUsado(idBl) = usado + quantity_stock
 
                             Next
 
