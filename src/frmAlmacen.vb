@@ -228,11 +228,11 @@ Public Class frmAlmacen
     End Sub
 
     Private Sub tv_AfterCollapse(sender As Object, e As TreeViewEventArgs) Handles tv.AfterCollapse
-        CompruebaNodoSelect(sender, e)
+        CompruebaNodoSelect(sender, New TreeViewEventArgs(tv.SelectedNode))
     End Sub
 
     Private Sub tv_AfterExpand(sender As Object, e As TreeViewEventArgs) Handles tv.AfterExpand
-        CompruebaNodoSelect(sender, e)
+        CompruebaNodoSelect(sender, New TreeViewEventArgs(tv.SelectedNode))
     End Sub
 
     Private Sub tv_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles tv.AfterSelect
@@ -240,8 +240,8 @@ Public Class frmAlmacen
     End Sub
 
     ''' <summary>
-    ''' This runs on expand and collapse as well as on select, and it loads for e.Node, the node
-    ''' that changed.
+    ''' This runs on expand and collapse as well as on select, and it always loads for the selected
+    ''' node, which the grid and the buttons also use.
     ''' </summary>
     Private Sub CompruebaNodoSelect(sender As Object, e As TreeViewEventArgs)
         Try
@@ -387,7 +387,7 @@ Public Class frmAlmacen
                     + "(SELECT M.symbol FROM config_measure M WHERE M.id = (SELECT P.measure_id FROM products_product P WHERE P.id = B.product_id)) As measure"
                     ' Pending transfer requests are only shown when a warehouse root is selected.
                     If tv.SelectedNode.SelectedImageKey = "0" Then
-                        _select += ", (SELECT SUM(R.quantity_pending) FROM warehouse_requesttransfer R WHERE R.company_id = company_id AND R.product_id = B.product_id AND R.location_destination_id = " & cmbWH.SelectedValue & " AND R.location_origin_id = " & ubicacion & ") As request_stock"
+                        _select += ", (SELECT SUM(R.quantity_pending) FROM warehouse_requesttransfer R WHERE R.company_id = " & My.Settings.Company & " AND R.product_id = B.product_id AND R.location_destination_id = " & cmbWH.SelectedValue & " AND R.location_origin_id = " & ubicacion & ") As request_stock"
                     End If
                     table = "warehouse_batchlocation BL LEFT JOIN warehouse_batch B ON BL.batch_id = B.id"
                     where = LCwhereRapido("BL.location_id", ubicacion)

@@ -12,7 +12,17 @@ Public Class AlmacenTests
             Application.DoEvents()
         End While
         Dim filas = frm.dgvStock.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells("code").Value), Function(r) CDec(r.Cells("stock").Value))
+        ' Desplegar otra rama no cambia la ubicación elegida (Recepción), ni su rótulo ni su rejilla.
+        frm.tv.SelectedNode = frm.tv.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Tag = "2")
+        frm.tv.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Tag = "4").Expand()
+        Assert.Equal(modBD.NameWareHouseComplete(2), frm.lblNodoSel.Text)
+        ' En la raíz de otro almacén, lo solicitado es solo de esta empresa.
+        Dim otra As Integer = BD.Valor("INSERT INTO warehouse_requesttransfer (company_id, product_id, location_origin_id, location_destination_id, quantity, quantity_pending) VALUES (2, 101, 20, 1, 7, 7) RETURNING id")
+        frm.tv.SelectedNode = frm.tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Tag = "20")
+        Dim solicitado As Object = frm.dgvStock.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("code").Value) = "8412345000010").Cells("request_stock").Value
+        BD.Valor("DELETE FROM warehouse_requesttransfer WHERE id = " & otra)
         frm.Close()
+        Assert.Equal(BD.Valor("SELECT sum(quantity_pending) FROM warehouse_requesttransfer WHERE company_id = 1 AND product_id = 101 AND location_origin_id = 20 AND location_destination_id = 1"), solicitado)
         ' Otras pruebas mueven stock: lo esperado es la suma de las ubicaciones del almacén 1.
         Dim suma As String = "WITH RECURSIVE L AS (SELECT id FROM warehouse_location WHERE id = 1 UNION ALL SELECT W.id FROM warehouse_location W JOIN L ON W.father_id = L.id) " &
             "SELECT sum(BL.stock) FROM warehouse_batchlocation BL JOIN warehouse_batch B ON B.id = BL.batch_id WHERE BL.location_id IN (SELECT id FROM L) AND B.product_id = "
