@@ -23,7 +23,7 @@ Public Class frmConfig
     ''' </summary>
     Private adapter As New Odbc.OdbcDataAdapter()
     Private cmdbld As New Odbc.OdbcCommandBuilder()
-    Private where As String = ""
+    Private where As String = " WHERE is_active = True"
     Private order As String = "id"
     Private languageselect As String
     Private fontselector As New System.Windows.Forms.FontDialog
@@ -640,7 +640,7 @@ Public Class frmConfig
             ' OFFSET is (page × size) − size. For example, page 3 with 20 rows per page gives
             ' OFFSET 40 LIMIT 20.
             sql = "SELECT * FROM users_user " +
-                where +
+                where + " ORDER BY email" +
                 " OFFSET " + ((UsrPaging1.cmbPages.SelectedItem * UsrPaging1.cmbPaginacion.SelectedItem) - UsrPaging1.cmbPaginacion.SelectedItem).ToString +
                 " LIMIT " + UsrPaging1.cmbPaginacion.SelectedItem.ToString
 
@@ -753,7 +753,7 @@ Public Class frmConfig
     End Sub
 
     Private Sub txtDrawerCodes_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtDrawerCodes.TextChanged
-        Cambios = Not txtDrawerCodes.Text = My.Settings.DrawerCodes
+        If txtDrawerCodes.Text <> My.Settings.DrawerCodes Then Cambios = True
     End Sub
 
     Private Sub cmdTiquetFont_Click(sender As System.Object, e As System.EventArgs) Handles cmdTiquetFont.Click

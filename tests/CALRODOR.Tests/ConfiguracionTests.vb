@@ -74,7 +74,8 @@ Public Class ConfiguracionTests
         Assert.Equal(2, frm.UsrPaging1.cmbPages.Items.Count)
         Assert.Equal(10, frm.dgvUsers.Rows.Count)
         frm.UsrPaging1.cmbPages.SelectedItem = 2
-        Assert.Equal(CInt(BD.Valor("SELECT COUNT(*) FROM users_user")) - 10, frm.dgvUsers.Rows.Count)
+        Assert.Equal(BD.Valor("SELECT string_agg(email, ' ' ORDER BY email) FROM (SELECT email FROM users_user WHERE is_active ORDER BY email OFFSET 10) u"),
+                     String.Join(" ", frm.dgvUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("email").Value)))
         ' Las casillas llevan el valor de cada usuario (Mono solo marca un Boolean) y no su texto.
         Assert.False(frm.dgvUsers.Columns("is_admin").Visible)
         Dim admin As DataGridViewColumn = frm.dgvUsers.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.HeaderText = "Administrador")
@@ -110,6 +111,9 @@ Public Class ConfiguracionTests
         frm.CharNumber.Value = 33
         frm.chkPrintSale.Checked = Not s.PrintSale
         frm.txturiAPI.Text = "http://127.0.0.1:1/api/"
+        ' Volver a dejar los códigos del cajón como estaban no borra los otros cambios.
+        frm.txtDrawerCodes.Text = "1"
+        frm.txtDrawerCodes.Text = s.DrawerCodes
         Dim venta As Boolean = frm.chkPrintSale.Checked
 
         ' Acepta la confirmación de frmConfig_FormClosing.
