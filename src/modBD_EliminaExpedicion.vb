@@ -106,7 +106,7 @@ Partial Module modBD
                         ' divided by multiplier, capped at its quantity. Example: 6 returned with
                         ' multiplier 3 adds 2 to the parent. A result of 0 leaves the parent line
                         ' untouched.
-                        consultafather = consultafather + "SET quantity_pending = (CASE WHEN quantity_pending + " & quantity_stock.ToString.Replace(",", ".") / multiplier & " > quantity THEN quantity ELSE quantity_pending + " & quantity_stock.ToString.Replace(",", ".") / multiplier & " END) "
+                        consultafather = consultafather + "SET quantity_pending = (CASE WHEN quantity_pending + " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " > quantity THEN quantity ELSE quantity_pending + " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " END) "
                         ' father_idline is quoted as a string literal with quotes doubled, unlike
                         ' idline, which is appended as a number.
                         consultafather = consultafather & "WHERE id = '" & Replace(father_idline, "'", "''") & "'"
@@ -230,7 +230,7 @@ Partial Module modBD
 
                     If pedidos_hijo = 1 Then
                         consultafather = "UPDATE purchases_purchaseorderline "
-                        consultafather = consultafather + "SET quantity_pending = (CASE WHEN quantity_pending + " & quantity_stock.ToString.Replace(",", ".") / multiplier & " > quantity THEN quantity ELSE quantity_pending + " & quantity_stock.ToString.Replace(",", ".") / multiplier & " END) "
+                        consultafather = consultafather + "SET quantity_pending = (CASE WHEN quantity_pending + " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " > quantity THEN quantity ELSE quantity_pending + " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " END) "
                         consultafather = consultafather & "WHERE id = '" & Replace(father_idline, "'", "''") & "'"
                     ElseIf pedidos_hijo > 1 Then
                         consultafather = "UPDATE purchases_purchaseorderline "

@@ -53,7 +53,7 @@ Partial Module modBD
                     ' and the parent unchanged.
                     If Num_father = 1 Then
                         sSQL09 = "UPDATE sales_saleorderline "
-                        sSQL09 = sSQL09 & "SET quantity_pending = (CASE WHEN quantity_pending - " & CDbl(quantity_stock.ToString.Replace(",", ".")) / multiplier & " < 0 THEN 0 ELSE quantity_pending - " & CDbl(quantity_stock.ToString.Replace(",", ".")) / multiplier & " END) "
+                        sSQL09 = sSQL09 & "SET quantity_pending = (CASE WHEN quantity_pending - " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " < 0 THEN 0 ELSE quantity_pending - " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " END) "
                         sSQL09 = sSQL09 & "WHERE id = " & CLng(father_idline)
                     ElseIf Num_father > 1 Then
                         sSQL09 = "UPDATE sales_saleorderline "
@@ -176,7 +176,7 @@ Partial Module modBD
                     Dim Num_father = Num_father_id(father_idline, "purchases_purchaseorderline")
                     If Num_father = 1 Then
                         sSQL09 = "UPDATE purchases_purchaseorderline "
-                        sSQL09 = sSQL09 & "SET quantity_pending = (CASE WHEN quantity_pending - " & CDbl(quantity_stock.ToString.Replace(",", ".")) / multiplier & " < 0 THEN 0 ELSE quantity_pending - " & CDbl(quantity_stock.ToString.Replace(",", ".")) / multiplier & " END) "
+                        sSQL09 = sSQL09 & "SET quantity_pending = (CASE WHEN quantity_pending - " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " < 0 THEN 0 ELSE quantity_pending - " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " END) "
                         sSQL09 = sSQL09 & "WHERE id = " & CLng(father_idline)
                     ElseIf Num_father > 1 Then
                         sSQL09 = "UPDATE purchases_purchaseorderline "
@@ -356,11 +356,11 @@ Partial Module modBD
 
         Catch ex As Exception
             MsgBox("Error: " & ex.Message)
+            last_trace = ""
             ' If the error came before BeginTransaction, trans is Nothing. Rollback then raises,
-            ' the empty Catch swallows it, and last_trace keeps its previous value.
+            ' and the empty Catch swallows it.
             Try
                 trans.Rollback()
-                last_trace = ""
             Catch
             End Try
         End Try

@@ -185,9 +185,9 @@ Partial Module modBD
             ' BeginTransaction. last_trace is cleared so callers do not see a trace id that was
             ' never committed. A failing Rollback is swallowed.
             MsgBox("Error al mover mercancía: " & ex.Message)
+            last_trace = ""
             Try
                 myTrans.Rollback()
-                last_trace = ""
             Catch
             End Try
         End Try

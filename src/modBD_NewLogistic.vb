@@ -147,11 +147,11 @@ Partial Module modBD
             ' then rolled back.
             MsgBox(ex.Message)
 
+            ' Cleared so the ids do not point at rows discarded by the rollback.
+            last_trace = ""
+            last_trace2 = ""
             Try
                 transaction.Rollback()
-                ' Cleared so the ids do not point at rows discarded by the rollback.
-                last_trace = ""
-                last_trace2 = ""
             Catch
             End Try
 

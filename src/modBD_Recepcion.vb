@@ -67,7 +67,7 @@ Partial Module modBD
                         ' When the line has a single father, the father is reduced by the same
                         ' quantity divided by multiplier. For example, 12 received with multiplier
                         ' 6 subtracts 2.
-                        update_linea2 = update_linea2 & "SET quantity_pending = (CASE WHEN quantity_pending - " & CDbl(quantity_stock.ToString.Replace(",", ".")) / multiplier & " < 0 THEN 0 ELSE quantity_pending - " & CDbl(quantity_stock.ToString.Replace(",", ".")) / multiplier & " END) "
+                        update_linea2 = update_linea2 & "SET quantity_pending = (CASE WHEN quantity_pending - " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " < 0 THEN 0 ELSE quantity_pending - " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " END) "
 
                         update_linea2 &= "WHERE id = " & CLng(father_idline)
                     ElseIf (n_f > 1) Then
@@ -188,7 +188,7 @@ Partial Module modBD
 
                     If n_f = 1 Then
                         update_linea2 = "UPDATE sales_saleorderline "
-                        update_linea2 = update_linea2 & "SET quantity_pending = (CASE WHEN quantity_pending - " & CDbl(quantity_stock.ToString.Replace(",", ".")) / multiplier & " < 0 THEN 0 ELSE quantity_pending - " & CDbl(quantity_stock.ToString.Replace(",", ".")) / multiplier & " END) "
+                        update_linea2 = update_linea2 & "SET quantity_pending = (CASE WHEN quantity_pending - " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " < 0 THEN 0 ELSE quantity_pending - " & (quantity_stock / multiplier).ToString.Replace(",", ".") & " END) "
                         update_linea2 &= "WHERE id = " & CLng(father_idline)
                     ElseIf (n_f > 1) Then
                         update_linea2 = "UPDATE sales_saleorderline "
@@ -391,12 +391,12 @@ Partial Module modBD
             ' Any failure shows the message and undoes every write in the transaction.
             MsgBox("Error: " & ex.Message)
 
+            ' Cleared so the id of a rolled-back trace, or of an earlier call, is never left behind.
+            last_trace = ""
             ' If the error came before BeginTransaction, transaction is still Nothing; the
             ' resulting exception is swallowed here.
             Try
                 transaction.Rollback()
-                ' Cleared so the id of a rolled-back trace is never left behind.
-                last_trace = ""
             Catch
 
             End Try

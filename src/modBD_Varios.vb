@@ -337,8 +337,7 @@ Partial Module modBD
                     OdbcComand1.Transaction = sqlTransaction
 
                     OdbcComand1.CommandText = pdSSQLString
-                    ' The new trace id is kept in last_trace. It is reset to "" only after a
-                    ' successful rollback.
+                    ' The new trace id is kept in last_trace. It is reset to "" if the call fails.
                     last_trace = OdbcComand1.ExecuteScalar().ToString
                     pdSSQLString2 = ""
                     ' If the batch is already at this location, its stock and units are increased.
@@ -369,9 +368,9 @@ Partial Module modBD
             sqlTransaction.Commit()
         Catch ex As Exception
             MsgBox("Error al expedir mercancía: " & ex.Message)
+            last_trace = ""
             Try
                 sqlTransaction.Rollback()
-                last_trace = ""
             Catch
 
             End Try

@@ -42,6 +42,9 @@ Public Class TransaccionesTests
         modBD.EliminaRecepcionMercancia("0", traza, lote, 2, "103", 4, 4, 1, linea, "", 1)
         Assert.Equal(10D, Num("SELECT quantity_pending FROM purchases_purchaseorderline WHERE id = " & linea))
         Assert.Equal(0D, Num("SELECT count(*) FROM warehouse_trace WHERE transaction_id = " & t))
+        ' Una línea que no existe falla antes de empezar y no deja la traza de la llamada anterior.
+        Assert.Equal(1, BD.Atendiendo(Sub() modBD.RecepcionMercancia("0", 0, 1, Nothing, "103", "", 1, 2, 1, t, "", 1)))
+        Assert.Equal("", modMain.last_trace)
     End Sub
 
     <Fact>
@@ -52,6 +55,9 @@ Public Class TransaccionesTests
         modBD.RecepcionMercancia("0", hijo, 4, Nothing, "101", "", 4, 2, 1, t, padre.ToString, 2)
         Assert.Equal(6D, Num("SELECT quantity_pending FROM purchases_purchaseorderline WHERE id = " & hijo))
         Assert.Equal(3D, Num("SELECT quantity_pending FROM purchases_purchaseorderline WHERE id = " & padre))
+        ' Medio paquete: 1 recibido con multiplicador 2.
+        BD.Atendiendo(Sub() modBD.RecepcionMercancia("0", hijo, 1, Nothing, "101", "", 1, 2, 1, t, padre.ToString, 2))
+        Assert.Equal(2.5D, Num("SELECT quantity_pending FROM purchases_purchaseorderline WHERE id = " & padre))
     End Sub
 
     <Fact>
@@ -73,6 +79,11 @@ Public Class TransaccionesTests
         Assert.Equal(1D, Num("SELECT quantity_pending FROM sales_saleorderline WHERE id = " & linea))
         Assert.Equal(antes + 2, Num("SELECT stock FROM warehouse_batchlocation WHERE batch_id = 1 AND location_id = 7"))
         Assert.Equal(11, BD.Valor("SELECT source_id FROM warehouse_trace WHERE transaction_id = " & t))
+        ' Devolución de medio paquete: 1 con multiplicador 2 baja el padre en 0,5.
+        Dim padre As Integer = BD.Valor("INSERT INTO sales_saleorderline (sale_order_id, product_id, description, quantity, quantity_pending, unit_of_measure_id) VALUES (3, 106, 'Kit', 2, 2, 1) RETURNING id")
+        Dim hijo As Integer = BD.Valor("INSERT INTO sales_saleorderline (sale_order_id, father_id, product_id, description, quantity, quantity_pending, unit_of_measure_id) VALUES (3, " & padre & ", 101, 'Tornillos', 4, 4, 1) RETURNING id")
+        BD.Atendiendo(Sub() modBD.RecepcionMercancia("1", hijo, 1, Now, "101", "", 1, 7, 1, t, padre.ToString, 2, 1, 9))
+        Assert.Equal(1.5D, Num("SELECT quantity_pending FROM sales_saleorderline WHERE id = " & padre))
     End Sub
 
     <Fact>
